@@ -1,0 +1,54 @@
+Partial Class FrmHauptfenster
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TSBTabelleAnzeigen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripDropDownButton3 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents AnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InfoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSSTabelleAnzeigen As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripButton5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SpeichernToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UmbenennenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KontextMenüThumpnails As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents DruckvorschauToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DruckenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton6 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SplitContainer5 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TSUnten As System.Windows.Forms.ToolStrip
+    Friend WithEvents TSLAnzahlGruppe1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSLAnzahlGruppe2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TSLAnzahlFotos As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents TSLLadezeit As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExportierenTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BearbeitenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FotoExportierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton7 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DoppeltelöschenTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DtpSpeichertag As System.Windows.Forms.DateTimePicker
+    Friend WithEvents RdbtnSpeichertag As System.Windows.Forms.RadioButton
+    Friend WithEvents KontextMenüExport As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ExportTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportBeendenTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShapeContainer1 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
+    Friend WithEvents OvalShapeRunter As Microsoft.VisualBasic.PowerPacks.OvalShape
+    Friend WithEvents OvalShapeHoch As Microsoft.VisualBasic.PowerPacks.OvalShape
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FotobuchTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnsehenTSMI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripDropDownButton4 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents TutorialErsteSchritteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
