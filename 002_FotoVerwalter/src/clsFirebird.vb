@@ -145,16 +145,16 @@ Public Class clsFirebird
         ' Version2.5 installiert -> Return2, Version3 installiert -> Return 3
         Dim objDirInfo() As System.IO.DirectoryInfo = Nothing
         Dim objFbInfo() As System.IO.DirectoryInfo = Nothing
-        Dim DriveLetter As String = System.IO.Directory.GetDirectoryRoot(_appStartPath)
+        Dim DriveLetter As String = System.IO.Directory.GetDirectoryRoot(_appStartPath).TrimEnd("\"c, "/"c)
 
         Try
             objDirInfo = New System.IO.DirectoryInfo(DriveLetter & "\Program files").GetDirectories("*.*")
             For i As Integer = 0 To objDirInfo.Length - 1
-                If objDirInfo(i).ToString.Trim.ToLower.StartsWith("firebird") Then
-                    objFbInfo = New System.IO.DirectoryInfo(DriveLetter & "\Program files\" & objDirInfo(i).ToString).GetDirectories("*.*")
+                If objDirInfo(i).Name.Trim.ToLower.StartsWith("firebird") Then
+                    objFbInfo = New System.IO.DirectoryInfo(DriveLetter & "\Program files\" & objDirInfo(i).Name).GetDirectories("*.*")
                     For j As Integer = 0 To objFbInfo.Length - 1
                         If objFbInfo(j).Name.ToString.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
-                            If My.Computer.FileSystem.FileExists(DriveLetter & "\Program files\" & objDirInfo(i).ToString & "\" & objFbInfo(j).ToString & "\bin\fbserver.exe") Then
+                            If My.Computer.FileSystem.FileExists(DriveLetter & "\Program files\" & objDirInfo(i).Name & "\" & objFbInfo(j).Name & "\bin\fbserver.exe") Then
                                 Return 2
                             End If
                         End If
