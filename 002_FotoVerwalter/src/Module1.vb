@@ -533,7 +533,8 @@ Module Module1
         End If
         backupService = New FbBackup
         With backupService
-            .BackupFiles.Add(New FbBackupFile(strBackupFile, 4096))
+            ' Den Pfad liest der Firebird-Server so, wie er übergeben wird.
+            .BackupFiles.Add(New FbBackupFile(strBackupFile.Replace("\"c, Path.DirectorySeparatorChar), 4096))
             .Verbose = True
             .Options = FbBackupFlags.IgnoreLimbo
             .ConnectionString = Verbindungsstring_feststellen()
