@@ -1,0 +1,54 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Reflection.Emit
+
+Public Class StartformTests
+
+    <Fact>
+    Public Sub L1_Startform_verschiebt_Release_und_startet_das_Programm()
+        Dim home = Neuer_Ordner(), start = Neuer_Ordner()
+        Dim registry = home & ".mono/registry/CurrentUser/software/norsania/fotoverwalter/"
+        Directory.CreateDirectory(registry)
+        File.WriteAllText(registry & "values.xml", "<values><value name=""StartPath"" type=""string"">" & start & "</value></values>")
+        Directory.CreateDirectory(start & "Release")
+        File.WriteAllText(start & "Hinweis.txt", "alt")
+        File.WriteAllText(start & "Release/Hinweis.txt", "neu")
+        Programm_erzeugen(start & "Release/FotoVerwalter.exe", start & "gestartet")
+
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(Path.GetDirectoryName(GetType(StartformTests).Assembly.Location), "FotoVerwalter Startform.exe") & """") With {.UseShellExecute = False}
+        psi.EnvironmentVariables("HOME") = home
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using p = Process.Start(psi)
+            Try
+                Dim bis = Date.Now.AddSeconds(60)
+                Do Until File.Exists(start & "gestartet") OrElse Date.Now > bis
+                    Threading.Thread.Sleep(200)
+                Loop
+            Finally
+                p.Kill()
+            End Try
+        End Using
+
+        Assert.True(File.Exists(start & "gestartet"))
+        Assert.Empty(Directory.GetFiles(start & "Release"))
+        Assert.Equal("neu", File.ReadAllText(start & "Hinweis.txt"))
+        Directory.Delete(home, True)
+        Directory.Delete(start, True)
+    End Sub
+
+    ''' <summary>Ein kleines Programm, das beim Start die Datei marke anlegt.</summary>
+    Private Shared Sub Programm_erzeugen(datei As String, marke As String)
+        Dim name As New AssemblyName(Path.GetFileNameWithoutExtension(datei))
+        Dim ab = AppDomain.CurrentDomain.DefineDynamicAssembly(name, AssemblyBuilderAccess.Save, Path.GetDirectoryName(datei))
+        Dim tb = ab.DefineDynamicModule(name.Name, Path.GetFileName(datei)).DefineType("Programm", TypeAttributes.Public)
+        Dim main = tb.DefineMethod("Main", MethodAttributes.Public Or MethodAttributes.Static)
+        Dim il = main.GetILGenerator()
+        il.Emit(OpCodes.Ldstr, marke)
+        il.Emit(OpCodes.Ldstr, "")
+        il.Emit(OpCodes.Call, GetType(File).GetMethod("WriteAllText", {GetType(String), GetType(String)}))
+        il.Emit(OpCodes.Ret)
+        tb.CreateType()
+        ab.SetEntryPoint(main, PEFileKinds.ConsoleApplication)
+        ab.Save(Path.GetFileName(datei))
+    End Sub
+End Class
