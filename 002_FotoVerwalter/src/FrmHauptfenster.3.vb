@@ -213,4 +213,8 @@ Partial Public Class FrmHauptfenster
         Definitions.lstKonvertierteFotosLöschen = New List(Of String)
     End Sub
 
+    Private Sub FrmStart_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
+        If frmgeladen Then anpassen.Anpassen(Me)
+    End Sub
+
 End Class

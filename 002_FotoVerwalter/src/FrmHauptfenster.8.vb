@@ -362,6 +362,10 @@ Partial Public Class FrmHauptfenster
 
     End Sub
 
+    Private Sub ExportBeendenTSMI_Click(sender As Object, e As EventArgs) Handles ExportBeendenTSMI.Click
+        If blFotobuch Then FotobuchTSMI_Click(FotobuchTSMI, e) Else ExportierenTSMI_Click(ExportierenTSMI, e)
+    End Sub
+
     Private Sub AnsehenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AnsehenTSMI.Click
         ' Opens strPfadname with the program Windows associates with it.
         Process.Start(strPfadname)
