@@ -471,6 +471,14 @@ Module Module1
     Public Function GetBmp(ByVal PicBytes As Byte()) As Bitmap
         Bytes = PicBytes
         Try
+            ' libgdiplus (Mono) liest die EXIF-Daten nur beim Laden aus einer Datei, nicht aus einem Stream
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Dim strTemp As String = Path.GetTempFileName
+                File.WriteAllBytes(strTemp, Bytes)
+                GetBmp = New Bitmap(strTemp)
+                File.Delete(strTemp)
+                Return GetBmp
+            End If
             Dim Tmp As MemoryStream = New MemoryStream(Bytes)
             Return New Bitmap(Tmp)
         Catch ex As Exception
@@ -1321,7 +1329,7 @@ Module Module1
         Dim fi As FileInfo = My.Computer.FileSystem.GetFileInfo(pfad)
         Try
             Using file As Image = img
-                file.Save(pfad.ToString.Trim, Dateiformat_auslesen(file))   'die Bilddatei in das von uns gew. Image Objekt einlesen
+                file.Save(pfad.ToString.Trim.Replace("\", Path.DirectorySeparatorChar), Dateiformat_auslesen(file))   'die Bilddatei in das von uns gew. Image Objekt einlesen
                 If blMeldung Then MsgBox("Das Foto wurde erfolgreich reproduziert")
             End Using
         Catch ex As Exception
@@ -1360,8 +1368,9 @@ Module Module1
         End If
 
         Try
-            Dim bm As Bitmap = New Bitmap(sSourceFile)
-            bm.Save(sDestFile, nFormat)
+            ' GDI+ öffnet die Pfade selbst, unter Mono also ohne MONO_IOMAP: "\" wird hier zum Trennzeichen des Systems
+            Dim bm As Bitmap = New Bitmap(sSourceFile.Replace("\", Path.DirectorySeparatorChar))
+            bm.Save(sDestFile.Replace("\", Path.DirectorySeparatorChar), nFormat)
             bm.Dispose()
             sDestFile = Nothing
             sSourceFile = Nothing
