@@ -8,7 +8,7 @@ set -e
 root=$(cd "$(dirname "$0")/.." && pwd)
 bin="$root/bin/"
 
-pkgs="mono-complete xvfb xauth firebird3.0-server xdotool imagemagick libimage-exiftool-perl"
+pkgs="mono-complete xvfb xauth firebird3.0-server xdotool imagemagick libimage-exiftool-perl acl openbox"
 missing=$(for p in $pkgs; do dpkg-query -W -f='${Status}\n' "$p" 2>/dev/null | grep -q "ok installed" || echo "$p"; done)
 if [ -n "$missing" ]; then
     export DEBIAN_FRONTEND=noninteractive
@@ -32,6 +32,8 @@ touch "/Program files/Firebird/Firebird_2_5/bin/fbserver.exe"
 # StartPath (other values of the key, such as NETCn, stay); Firebird (user firebird) creates FOTO.FDB there
 mkdir -p "$bin"
 chmod 777 "$bin"
+# folders the program creates there later (Resources\Datensicherung\...) stay writable for the server too
+setfacl -R -m u:firebird:rwx -m d:u:firebird:rwx "$bin"
 csharp -e "Microsoft.Win32.Registry.SetValue(@\"HKEY_CURRENT_USER\Software\NORSANIA\FotoVerwalter\", \"StartPath\", @\"$bin\");"
 runuser -u firebird -- test -w "$bin" || echo "Warnung: $bin ist für den Benutzer firebird nicht erreichbar" >&2
 echo "StartPath=$bin"
