@@ -246,7 +246,7 @@ Partial Public Class FrmHauptfenster
 
         'alle Files downloaden
         Dim strFtpPath As String = "/resources/FotoVerwalterUpdate/"
-        Dim strFile As String = ""
+        Dim strFile As String = "FotoVerwalter Startform.exe"
 
         Dim sftpStart As New Sftp(strStartPath, "files.example", strFtpUser, strFtpPassword, 22)
         Try
