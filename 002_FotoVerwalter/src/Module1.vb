@@ -1150,7 +1150,7 @@ Module Module1
                     "und wird mit dem nächsten Programmstart installiert"
                 Dim frmMessage_Dupletten_loeschen As New frmMessage(strMeldung, 10)
                 frmMessage_Dupletten_loeschen.TopMost = True
-                frmMessage_Dupletten_loeschen.Show()
+                frmMessage_Dupletten_loeschen.ShowDialog()
             Else
                 strMeldung = "Die neuste Version des Programms wurde erfolgreich heruntergeladen" & vbNewLine &
                     "und wird mit dem nächsten Programmstart installiert" & vbNewLine & vbNewLine &
@@ -1159,7 +1159,7 @@ Module Module1
                 "muss FotoVerwalter zur Aktualisierung von einem Nutzer mit Admin-Rechten gestartet werden!"
                 Dim frmMessage_Dupletten_loeschen As New frmMessage(strMeldung, 20)
                 frmMessage_Dupletten_loeschen.TopMost = True
-                frmMessage_Dupletten_loeschen.Show()
+                frmMessage_Dupletten_loeschen.ShowDialog()
 
             End If
         Catch ex As Exception
