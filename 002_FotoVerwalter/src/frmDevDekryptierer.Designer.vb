@@ -92,8 +92,6 @@ Partial Class frmDevDekryptierer
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.TbxEnc)
         Me.Controls.Add(Me.Button1)
-        Me.MaximumSize = New System.Drawing.Size(808, 215)
-        Me.MinimumSize = New System.Drawing.Size(808, 215)
         Me.Name = "frmDevDekryptierer"
         Me.ShowInTaskbar = False
         Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Hide
