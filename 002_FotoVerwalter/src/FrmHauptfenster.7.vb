@@ -251,11 +251,6 @@ Partial Public Class FrmHauptfenster
 
             End Try
 
-            ' Comboxboxen aktualisieren
-            Call Combobox_Items_laden("GRUPPE_1", CbxGruppe1)
-            Call Combobox_Items_laden("GRUPPE_2", CbxGruppe2)
-            Call Combobox_Items_laden("FOTO_NAME", CbxName)
-
         Else
             Exit Sub
         End If
@@ -283,6 +278,11 @@ Partial Public Class FrmHauptfenster
         Catch ex As Exception
 
         End Try
+
+        ' Comboxboxen aktualisieren (nach der Datenbank, aus der sie geladen werden)
+        Call Combobox_Items_laden("GRUPPE_1", CbxGruppe1)
+        Call Combobox_Items_laden("GRUPPE_2", CbxGruppe2)
+        Call Combobox_Items_laden("FOTO_NAME", CbxName)
     End Sub
 
     Private Sub CbxSuchfeld_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CbxSuchfeld.SelectedIndexChanged
