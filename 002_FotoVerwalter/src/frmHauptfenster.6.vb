@@ -305,7 +305,8 @@ Partial Public Class FrmHauptfenster
 
         Dim img As Image
 
-        If PbxVollbild.BackgroundImage IsNot Nothing Then
+        ' Before the first full view PbxVollbild is Nothing; then the small preview is printed.
+        If PbxVollbild IsNot Nothing AndAlso PbxVollbild.BackgroundImage IsNot Nothing Then
             ' 50 less than the margin width leaves 25 units on each side. The full-screen image is
             ' preferred over the small preview.
             img = PicResizeByWidth(PbxVollbild.BackgroundImage, e.MarginBounds.Width - 50)
