@@ -1,0 +1,252 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Drawing.Printing
+
+''' <summary>
+''' Jobs F10–F17 im Hauptfenster: Fotodaten bearbeiten, neue Gruppe, Foto löschen, Duplikate löschen,
+''' Export eines Fotos und mehrerer Zeilen, Fotobuch, Druckvorschau und Druck.
+''' </summary>
+Public Class JobBearbeitungTests
+    Inherits MitDatenbank
+
+    Private f As FrmHauptfenster
+
+    Public Sub New()
+        Foto_speichern("Reise", "Rom", "Kolosseum", #2019-05-01 12:00#, Color.Red)
+        Foto_speichern("Reise", "Rom", "Forum", #2019-05-02 12:00#, Color.Green)
+        Foto_speichern("Familie", "Feier", "Torte", #2020-07-01 12:00#, Color.Blue)
+        ' Exporte landen im StartPath: dort liegt nur, was das Programm schreibt.
+        For Each d In Directory.GetFiles(Ordner)
+            File.Delete(d)
+        Next
+    End Sub
+
+    ''' <summary>Öffnet das Hauptfenster wie das Programm und lädt die Fotos; liefert die Meldungen dabei.</summary>
+    Private Function Laden() As List(Of String)
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(JobBearbeitungTests).Assembly.Location), "FotoVerwalter Startform.exe"), Ordner & "FotoVerwalter Startform.exe", True)
+        f = New FrmHauptfenster
+        Return Mit_Meldungen(Sub()
+                                 f.Show()
+                                 Application.DoEvents()
+                                 f.TSBLaden.PerformClick()
+                             End Sub)
+    End Function
+
+    Private Function Zeile(name As String) As Integer
+        Return f.Dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("FOTO_NAME").Value.ToString = name).Index
+    End Function
+
+    Private Function Namen() As String()
+        ' Die Textspalten sind BLOBs: ORDER BY ordnet sie nicht nach dem Text.
+        Return f.Dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("FOTO_NAME").Value.ToString).OrderBy(Function(n) n).ToArray
+    End Function
+
+    ''' <summary>Maustaste auf der Zelle Fotoname der Zeile, über das CellMouseDown-Ereignis des Grids.</summary>
+    Private Sub Klick(name As String, taste As MouseButtons)
+        Dim z = Zeile(name)
+        Dim e As New DataGridViewCellMouseEventArgs(3, z, 5, 5, New MouseEventArgs(taste, 1, 5, 5, 0))
+        GetType(DataGridView).GetMethod("OnCellMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Dgv, {e})
+        If taste = MouseButtons.Left Then
+            f.Dgv.ClearSelection()
+            f.Dgv.CurrentCell = f.Dgv.Rows(z).Cells(3)
+        End If
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Der Mauszeiger kommt auf das Vorschaubild, wie vor jedem Rechtsklick auf das Bild.</summary>
+    Private Sub Auf_das_Bild()
+        GetType(Control).GetMethod("OnMouseEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Pbx0, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Bedient den obersten Dialog mit einem Schritt je Timertakt; solange darüber eine Meldung offen
+    ''' ist, wartet er. Sind alle Schritte getan und ist der Dialog noch offen, wird er abgebrochen.
+    ''' </summary>
+    Private Shared Function Schritte(Of T As Form)(ParamArray schritt() As Action(Of T)) As Action(Of Form)
+        Dim i = 0
+        Return Sub(d)
+                   If Application.OpenForms.Cast(Of Form).Count(Function(x) x.Modal) > 1 Then Return
+                   If i >= schritt.Length Then
+                       d.DialogResult = DialogResult.Cancel
+                       Return
+                   End If
+                   Dim s = schritt(i)
+                   i += 1
+                   d.BeginInvoke(Sub() s(DirectCast(d, T)))
+               End Sub
+    End Function
+
+    Private Function Wert(spalte As String, id As Integer) As Object
+        Return New FirebirdSql.Data.FirebirdClient.FbCommand("SELECT " & spalte & " FROM FOTO WHERE ID = " & id, FbCn).ExecuteScalar
+    End Function
+
+    Private Function ID(name As String) As Integer
+        Return CInt(f.Dgv.Rows(Zeile(name)).Cells("ID").Value)
+    End Function
+
+    <Fact>
+    Public Sub F10_Bearbeiten_ändert_die_Fotodaten()
+        Laden()
+        Dim nr = ID("Kolosseum")
+        Klick("Kolosseum", MouseButtons.Right)
+        Assert.True(f.KontextMenüDgv.Visible)
+        Dim bisher As String = Nothing
+        Dim texte = Mit_Meldungen(Sub() f.BearbeitenToolStripMenuItem.PerformClick(), bedienen:=Schritte(Of frmBearbeitung)(
+            Sub(d)
+                d.TbxGruppeNeu.Text = ""
+                d.TbxUntergruppeNeu.Text = "Antike"
+                d.Button2.PerformClick()       ' leere Kategorie: abgewiesen, der Dialog bleibt offen
+            End Sub,
+            Sub(d)
+                bisher = d.CbxGruppe.Text
+                d.Button3.PerformClick()       ' bisherige Kategorie übernehmen
+                d.TbxUntergruppeNeu.Text = "Via Appia"
+                d.TbxNameNeu.Text = "Bogen"
+                d.tbxBeschreibungNeu.Text = "am Abend"
+                d.Button2.PerformClick()
+            End Sub))
+        Assert.Contains("Eingabe fehlt", texte)
+        Assert.Equal("Reise", bisher)
+        Assert.Equal({"REISE", "VIA_APPIA", "Bogen", "am Abend"}, {"GRUPPE_1", "GRUPPE_2", "FOTO_NAME", "SCHLAGWOERTER"}.Select(Function(s) Wert(s, nr).ToString))
+        Dim r = f.Dgv.Rows(Zeile("Bogen"))
+        Assert.Equal("VIA_APPIA", r.Cells("GRUPPE_2").Value)
+        Assert.Contains("VIA_APPIA", f.CbxGruppe2.Items.Cast(Of Object).Select(Function(o) o.ToString))
+    End Sub
+
+    <Fact>
+    Public Sub F11_Neue_Gruppe_für_mehrere_Zeilen()
+        Laden()
+        Dim ids = {ID("Kolosseum"), ID("Torte")}
+        ' Nur das Ereignis: Monos Grid setzt bei einem echten Rechtsklick die Auswahl auf die eine Zeile zurück.
+        Klick("Kolosseum", MouseButtons.Right)
+        Klick("Torte", MouseButtons.Right)
+        Assert.True(f.KontextMenüNeugruppierung.Visible)
+        Mit_Meldungen(Sub() f.NeueGruppierungTSMI.PerformClick(), bedienen:=Schritte(Of frmNeueGruppe)(
+            Sub(d)
+                d.TbxGruppeNeu.Text = "Beste Fotos"
+                d.BtnOK.PerformClick()
+            End Sub))
+        Assert.Equal({"Beste Fotos", "Beste Fotos", "Rom"}, ids.Concat({ID("Forum")}).Select(Function(i) Wert("GRUPPE_2", i).ToString))
+        Assert.Equal({"Beste Fotos", "Beste Fotos"}, {"Kolosseum", "Torte"}.Select(Function(n) f.Dgv.Rows(Zeile(n)).Cells("GRUPPE_2").Value))
+        f.TSBLaden.PerformClick()
+        Assert.Equal({"Beste Fotos", "Beste Fotos", "Rom"}, {"Kolosseum", "Torte", "Forum"}.Select(Function(n) f.Dgv.Rows(Zeile(n)).Cells("GRUPPE_2").Value))
+    End Sub
+
+    <Fact>
+    Public Sub F12_Foto_löschen_setzt_AK_TIV_0()
+        Laden()
+        Dim nr = ID("Forum")
+        Klick("Forum", MouseButtons.Right)
+        Assert.Equal({"Soll das ausgewählte Foto unwiderruflich aus der Anzeige entfernt werden?"},
+                     Mit_Meldungen(Sub() f.FotoLöschenToolStripMenuItem.PerformClick(), DialogResult.No))
+        Assert.Equal(1, CInt(Wert("AK_TIV", nr)))
+        Mit_Meldungen(Sub() f.FotoLöschenToolStripMenuItem.PerformClick(), DialogResult.Yes)
+        Assert.Equal(0, CInt(Wert("AK_TIV", nr)))
+        Assert.Equal(3, Anzahl("1 = 1"))
+        Assert.Equal({"Kolosseum", "Torte"}, Namen())
+    End Sub
+
+    <Fact>
+    Public Sub F13_Doppelte_löschen()
+        Foto_speichern("Reise", "Rom", "Kolosseum Kopie", #2019-05-03 12:00#, Color.Red)
+        Assert.Single(Laden(), Function(t) t.StartsWith("Die Datenbank enthält 1 Fotos, die als Duplikate erkannt wurden"))
+        Assert.True(f.DoppeltelöschenTSMI.Available)
+        Dim texte = Mit_Meldungen(Sub() f.DoppeltelöschenTSMI.PerformClick(), DialogResult.Yes)
+        Assert.Equal({"Sollen die Duplikate unwiderruflich entfernt werden?", "Es wurden 1 Duplikate gelöscht"}, texte)
+        Assert.Equal(0, Anzahl("FOTO_NAME = 'Kolosseum'"))
+        Assert.Equal({"Forum", "Kolosseum Kopie", "Torte"}, Namen())
+        Assert.False(f.DoppeltelöschenTSMI.Available)
+    End Sub
+
+    <Fact>
+    Public Sub F14_Angezeigtes_Foto_in_jedem_Format_exportieren()
+        Laden()
+        ' Zuletzt png: die anderen Exporte schreiben das Original (PNG) als Zwischenbild und löschen es wieder.
+        Dim formate = {(f.BmpToolStripMenuItem, "bmp", Imaging.ImageFormat.Bmp), (f.GifToolStripMenuItem, "gif", Imaging.ImageFormat.Gif),
+                       (f.JpgToolStripMenuItem, "jpeg", Imaging.ImageFormat.Jpeg), (f.TiffToolStripMenuItem, "tiff", Imaging.ImageFormat.Tiff),
+                       (f.WmfToolStripMenuItem, "wmf", Imaging.ImageFormat.Png), (f.PngToolStripMenuItem, "png", Imaging.ImageFormat.Png)}
+        For Each fmt In formate
+            Klick("Kolosseum", MouseButtons.Left)
+            Assert.NotNull(f.Pbx0.BackgroundImage)
+            Auf_das_Bild()
+            Dim texte = Mit_Meldungen(Sub() fmt.Item1.PerformClick())
+            Dim datei = Ordner & "Kolosseum." & fmt.Item2
+            Assert.True(File.Exists(datei), datei & " fehlt; im Ordner: " & String.Join(", ", Directory.GetFiles(Ordner)) & " Meldungen: " & String.Join("|", texte))
+            Using b As New Bitmap(datei)
+                Assert.Equal(fmt.Item3, b.RawFormat)
+                Dim p = b.GetPixel(30, 20)                  ' GIF und JPEG treffen das Rot nur ungefähr
+                Assert.True(p.R > 230 AndAlso p.G < 20 AndAlso p.B < 20, fmt.Item2 & ": " & p.ToString)
+            End Using
+        Next
+        Assert.Equal(7, Directory.GetFiles(Ordner).Length)   ' sechs Exporte und die Startform
+    End Sub
+
+    <Fact>
+    Public Sub F15_Mehrere_Zeilen_exportieren()
+        Laden()
+        f.ExportierenTSMI.PerformClick()
+        Assert.True(f.SplitContainer1.Panel1Collapsed)
+        Klick("Kolosseum", MouseButtons.Right)
+        Klick("Torte", MouseButtons.Right)
+        Assert.True(f.KontextMenüExport.Visible)
+        Dim texte = Mit_Meldungen(Sub() f.TSMI3.PerformClick())
+        Assert.Single(texte, Function(t) t.StartsWith("2 Fotos wurden exportiert nach"))
+        Assert.Equal({"FotoVerwalter Startform.exe", "Kolosseum.jpeg", "Torte.jpeg"}, Directory.GetFiles(Ordner).Select(Function(d) Path.GetFileName(d)).OrderBy(Function(n) n))
+        f.ExportBeendenTSMI.PerformClick()
+        Assert.False(f.SplitContainer1.Panel1Collapsed)
+        Assert.Equal("&Export", f.ExportierenTSMI.Text)
+        Assert.False(f.TSMI1.Available)
+    End Sub
+
+    <Fact>
+    Public Sub F16_Fotobuch_im_gewählten_Format()
+        Laden()
+        f.FotobuchTSMI.PerformClick()
+        Klick("Kolosseum", MouseButtons.Right)
+        Klick("Forum", MouseButtons.Right)
+        Dim texte = Mit_Meldungen(Sub() f.ExportTSMI.PerformClick(), bedienen:=Schritte(Of frmFotobuch)(
+            Sub(d)
+                d.Rdbtn3.Checked = True        ' .jpg
+                d.TbxBuchname.Text = "Rom 2019"
+                d.BtnWeiter.PerformClick()
+            End Sub))
+        Dim buch = Ordner & "Rom_2019/"
+        Assert.Single(texte, Function(t) t.StartsWith("2 Fotos wurden exportiert nach"))
+        Assert.Equal({"Forum.jpeg", "Forum.png", "Kolosseum.jpeg", "Kolosseum.png"}, Directory.GetFiles(buch).Select(Function(d) Path.GetFileName(d)).OrderBy(Function(n) n))
+        Assert.Equal(Color.LightGreen, f.Dgv.Rows(Zeile("Forum")).DefaultCellStyle.BackColor)
+        Assert.True(f.AnsehenTSMI.Available)
+        ' Beenden löscht die Zwischendateien (das Original als PNG) im Buch.
+        f.FotobuchTSMI.PerformClick()
+        Assert.Equal({"Forum.jpeg", "Kolosseum.jpeg"}, Directory.GetFiles(buch).Select(Function(d) Path.GetFileName(d)).OrderBy(Function(n) n))
+    End Sub
+
+    <Fact>
+    Public Sub F17_Druckvorschau_und_Druck_zeigen_das_Foto()
+        Laden()
+        Klick("Kolosseum", MouseButtons.Left)
+        Auf_das_Bild()          ' bei laufenden Bildern (Standard) ohne Vollbild: PbxVollbild bleibt Nothing
+        Dim gedruckt As New List(Of String)
+        AddHandler f.PrintImage.BeginPrint, Sub(s, e) gedruckt.Add(f.PrintImage.DocumentName)
+        Dim vorschau As PrintPreviewDialog = Nothing
+        Mit_Meldungen(Sub() f.DruckvorschauToolStripMenuItem.PerformClick(), bedienen:=Schritte(Of Form)(
+            Sub(d) vorschau = TryCast(d, PrintPreviewDialog)))
+        ' Ohne Drucker (CUPS ohne Warteschlange) meldet Monos Vorschau das und zeigt keine Seite.
+        Assert.Same(f.PrintPreviewDialog1, vorschau)
+        Assert.Same(f.PrintImage, vorschau.Document)
+        Assert.NotEmpty(gedruckt)
+        gedruckt.Clear()
+        Assert.Empty(Mit_Meldungen(Sub() f.DruckenToolStripMenuItem.PerformClick()))
+        Assert.Equal({"Print Picture"}, gedruckt)
+
+        ' Die Seite, die PrintPage zeichnet: das Foto auf Breite des Rands weniger 50, mittig am oberen Rand.
+        Using seite As New Bitmap(850, 1100), g = Graphics.FromImage(seite)
+            g.Clear(Color.White)
+            Dim e As New PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+            GetType(PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PrintImage, {e})
+            Assert.Equal(Color.Red.ToArgb, seite.GetPixel(425, 300).ToArgb)
+            Assert.Equal(Color.White.ToArgb, seite.GetPixel(115, 300).ToArgb)
+            Assert.Equal(Color.White.ToArgb, seite.GetPixel(425, 95).ToArgb)
+        End Using
+    End Sub
+End Class
