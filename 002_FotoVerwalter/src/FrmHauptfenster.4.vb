@@ -386,6 +386,9 @@ Partial Public Class FrmHauptfenster
             End Try
         End With
 
+        ' Unter Mono baut das erste Anzeigen des Grids die Spalten neu auf; erst danach werden sie eingestellt.
+        Dgv.Show()
+
         'Dgv anpassen
         Try
 
@@ -443,8 +446,6 @@ Partial Public Class FrmHauptfenster
             End If
 
         Next
-
-        Dgv.Show()
 
         Try
 
