@@ -316,7 +316,7 @@ Partial Public Class FrmHauptfenster
                 .Image = img
                 ' GbxMetadaten is placed first, 10 px from the panel's right edge, because the
                 ' picture box position on the next line depends on it.
-                GbxMetadaten.Location = New Point(SplitContainer1.Panel2.Right - (GbxMetadaten.Width + 10), 0)
+                GbxMetadaten.Location = New Point(SplitContainer1.Panel2.Width - (GbxMetadaten.Width + 10), 0)
                 .Location = New Point(GbxMetadaten.Left - (PbxVollbild.Width + 10), 5)
                 ' Height and Width above only size the thumbnail request. This line replaces them
                 ' with the actual thumbnail size.
