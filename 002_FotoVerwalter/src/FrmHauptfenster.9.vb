@@ -285,10 +285,11 @@ Partial Public Class FrmHauptfenster
                         BtnSlideshowStart.Show()
                         BtnSlideshowStop.Hide()
                         Try
-                            ' At the first row Rows(-1) throws, the Catch skips the decrement, and
-                            ' the index stays put.
-                            Dgv.Rows(oldIndex - 1).Selected = True
+                            ' Dgv_SelectionChanged loads the photo of row intRowindex, so the index is
+                            ' set before the row is selected. At the first row Rows(-1) throws, oldIndex
+                            ' stays put, and intRowindex is set back from it at the end.
                             intRowindex -= 1
+                            Dgv.Rows(oldIndex - 1).Selected = True
                             oldIndex = intRowindex
 
                         Catch ex As Exception
@@ -299,8 +300,8 @@ Partial Public Class FrmHauptfenster
                         BtnSlideshowStart.Show()
                         BtnSlideshowStop.Hide()
                         Try
-                            Dgv.Rows(oldIndex + 1).Selected = True
                             intRowindex += 1
+                            Dgv.Rows(oldIndex + 1).Selected = True
                             oldIndex = intRowindex
 
                         Catch ex As Exception
@@ -397,8 +398,8 @@ Partial Public Class FrmHauptfenster
                     Exit Sub
                 Case Else
                     Try
-                        Dgv.Rows(oldIndex + 1).Selected = True
                         intRowindex += 1
+                        Dgv.Rows(oldIndex + 1).Selected = True
                         oldIndex = intRowindex
                     Catch ex As Exception
                     End Try
@@ -410,8 +411,8 @@ Partial Public Class FrmHauptfenster
                     Exit Sub
                 Case Else
                     Try
-                        Dgv.Rows(oldIndex - 1).Selected = True
                         intRowindex -= 1
+                        Dgv.Rows(oldIndex - 1).Selected = True
                         oldIndex = intRowindex
 
                     Catch ex As Exception
