@@ -311,6 +311,10 @@ Partial Public Class FrmHauptfenster
                             Exit Sub
                         End If
 
+                        ' The shown photo is taken before the selection moves; at the first row the
+                        ' two steps below end on the second row.
+                        Dim intLöschID As Integer = Dgv.Rows(oldIndex).Cells(0).Value
+
                         'nächstletztes Foto 
                         Try
                             Dgv.Rows(oldIndex - 1).Selected = True
@@ -328,7 +332,7 @@ Partial Public Class FrmHauptfenster
                         End Try
 
                         'foto löschen
-                        If Bild_löschen(Dgv.Rows(oldIndex).Cells(0).Value) = True Then
+                        If Bild_löschen(intLöschID) = True Then
                             MsgBox("Das Foto wurde erfolgreich gelöscht und nach dem nächsten Laden nicht mehr angezeigt")
                             ' After a successful delete the view moves one row on; the grid row
                             ' itself remains until the next load.
