@@ -341,7 +341,7 @@ Partial Public Class FrmHauptfenster
             PbxLaufbilder.Hide()
 
             ' Anhalten der Laufbilder, wenn nicht visible
-            If AnToolStripMenuItem.Text.ToString.Trim.EndsWith("an") Then
+            If AnToolStripMenuItem.Text.ToString.Trim.EndsWith("aus") Then
                 TmrLaufbilder.[Stop]()
                 PbxLaufbilder.Hide()
             End If
