@@ -323,9 +323,10 @@ Partial Public Class FrmHauptfenster
                 .Size = New Size(img.Width, img.Height)
                 .BorderStyle = BorderStyle.Fixed3D
                 .BringToFront()
+                ' Hiding the grid starts the running pictures (Dgv_VisibleChanged), so it comes first.
+                Dgv.Hide()
                 TmrLaufbilder.Stop()
                 PbxLaufbilder.Hide()
-                Dgv.Hide()
             End With
         Catch ex As Exception
         End Try
