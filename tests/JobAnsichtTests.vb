@@ -107,6 +107,14 @@ Public Class JobAnsichtTests
         Assert.Equal(Color.Lime.ToArgb, Farbe(f.Pbx0.BackgroundImage))
         Assert.True(f.OvalShapeRunter.Visible)
 
+        ' Maus über der Vorschau: Großbild mit Metadaten, bis die Maus sie verlässt
+        Auslösen(f.Pbx0, "OnMouseEnter")
+        Assert.True(f.GbxMetadaten.Visible)
+        Assert.Equal("Software: Test", f.LblAus3.Text)
+        Assert.Equal("&Fixieren", f.FixierenToolStripMenuItem.Text)
+        Auslösen(f.Pbx0, "OnMouseLeave")
+        Assert.False(f.GbxMetadaten.Visible)
+
         ' Pfeil nach unten: A, um 90° gedreht (EXIF-Orientierung 6), mit Metadaten
         Auslösen(f.OvalShapeRunter, "OnClick")
         Assert.Equal(Zeile("A"), f.Dgv.SelectedRows(0).Index)
@@ -122,6 +130,8 @@ Public Class JobAnsichtTests
         f.FixierenToolStripMenuItem.PerformClick()
         Auslösen(f.OvalShapeRunter, "OnMouseLeave")
         Assert.True(f.GbxMetadaten.Visible)
+        Auslösen(f.Pbx0, "OnMouseEnter")
+        Assert.Equal("&Lösen", f.FixierenToolStripMenuItem.Text)
         f.FixierenToolStripMenuItem.PerformClick()
         Assert.False(f.GbxMetadaten.Visible)
         Assert.True(f.Dgv.Visible)
