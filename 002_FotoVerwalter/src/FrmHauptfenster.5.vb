@@ -316,16 +316,17 @@ Partial Public Class FrmHauptfenster
                 .Image = img
                 ' GbxMetadaten is placed first, 10 px from the panel's right edge, because the
                 ' picture box position on the next line depends on it.
-                GbxMetadaten.Location = New Point(SplitContainer1.Panel2.Right - (GbxMetadaten.Width + 10), 0)
+                GbxMetadaten.Location = New Point(SplitContainer1.Panel2.Width - (GbxMetadaten.Width + 10), 0)
                 .Location = New Point(GbxMetadaten.Left - (PbxVollbild.Width + 10), 5)
                 ' Height and Width above only size the thumbnail request. This line replaces them
                 ' with the actual thumbnail size.
                 .Size = New Size(img.Width, img.Height)
                 .BorderStyle = BorderStyle.Fixed3D
                 .BringToFront()
+                ' Hiding the grid starts the running pictures (Dgv_VisibleChanged), so it comes first.
+                Dgv.Hide()
                 TmrLaufbilder.Stop()
                 PbxLaufbilder.Hide()
-                Dgv.Hide()
             End With
         Catch ex As Exception
         End Try

@@ -285,10 +285,11 @@ Partial Public Class FrmHauptfenster
                         BtnSlideshowStart.Show()
                         BtnSlideshowStop.Hide()
                         Try
-                            ' At the first row Rows(-1) throws, the Catch skips the decrement, and
-                            ' the index stays put.
-                            Dgv.Rows(oldIndex - 1).Selected = True
+                            ' Dgv_SelectionChanged loads the photo of row intRowindex, so the index is
+                            ' set before the row is selected. At the first row Rows(-1) throws, oldIndex
+                            ' stays put, and intRowindex is set back from it at the end.
                             intRowindex -= 1
+                            Dgv.Rows(oldIndex - 1).Selected = True
                             oldIndex = intRowindex
 
                         Catch ex As Exception
@@ -299,8 +300,8 @@ Partial Public Class FrmHauptfenster
                         BtnSlideshowStart.Show()
                         BtnSlideshowStop.Hide()
                         Try
-                            Dgv.Rows(oldIndex + 1).Selected = True
                             intRowindex += 1
+                            Dgv.Rows(oldIndex + 1).Selected = True
                             oldIndex = intRowindex
 
                         Catch ex As Exception
@@ -309,6 +310,10 @@ Partial Public Class FrmHauptfenster
                         If MessageBox.Show("Soll das Foto wirklich gelöscht werden?", "Unwiderruflich löschen?", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
                             Exit Sub
                         End If
+
+                        ' The shown photo is taken before the selection moves; at the first row the
+                        ' two steps below end on the second row.
+                        Dim intLöschID As Integer = Dgv.Rows(oldIndex).Cells(0).Value
 
                         'nächstletztes Foto 
                         Try
@@ -327,7 +332,7 @@ Partial Public Class FrmHauptfenster
                         End Try
 
                         'foto löschen
-                        If Bild_löschen(Dgv.Rows(oldIndex).Cells(0).Value) = True Then
+                        If Bild_löschen(intLöschID) = True Then
                             MsgBox("Das Foto wurde erfolgreich gelöscht und nach dem nächsten Laden nicht mehr angezeigt")
                             ' After a successful delete the view moves one row on; the grid row
                             ' itself remains until the next load.
@@ -397,8 +402,8 @@ Partial Public Class FrmHauptfenster
                     Exit Sub
                 Case Else
                     Try
-                        Dgv.Rows(oldIndex + 1).Selected = True
                         intRowindex += 1
+                        Dgv.Rows(oldIndex + 1).Selected = True
                         oldIndex = intRowindex
                     Catch ex As Exception
                     End Try
@@ -410,8 +415,8 @@ Partial Public Class FrmHauptfenster
                     Exit Sub
                 Case Else
                     Try
-                        Dgv.Rows(oldIndex - 1).Selected = True
                         intRowindex -= 1
+                        Dgv.Rows(oldIndex - 1).Selected = True
                         oldIndex = intRowindex
 
                     Catch ex As Exception
