@@ -8,7 +8,7 @@ set -e
 root=$(cd "$(dirname "$0")/.." && pwd)
 bin="$root/bin/"
 
-pkgs="mono-complete xvfb xauth firebird3.0-server xdotool imagemagick libimage-exiftool-perl acl openbox"
+pkgs="mono-complete xvfb xauth firebird3.0-server xdotool imagemagick libimage-exiftool-perl acl openbox xdg-utils"
 missing=$(for p in $pkgs; do dpkg-query -W -f='${Status}\n' "$p" 2>/dev/null | grep -q "ok installed" || echo "$p"; done)
 if [ -n "$missing" ]; then
     export DEBIAN_FRONTEND=noninteractive

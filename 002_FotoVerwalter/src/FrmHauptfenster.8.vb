@@ -372,7 +372,12 @@ Partial Public Class FrmHauptfenster
     End Sub
 
     Private Sub TutorialErsteSchritteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TutorialErsteSchritteToolStripMenuItem.Click
-        Process.Start("http://www.fototutorials.example/fotoverwalter-tutorials-1")
+        ' Monos Process.Start öffnet unter Linux keine Adresse; dort öffnet xdg-open sie mit dem Standardprogramm
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", "http://www.fototutorials.example/fotoverwalter-tutorials-1")
+        Else
+            Process.Start("http://www.fototutorials.example/fotoverwalter-tutorials-1")
+        End If
     End Sub
 
     ''' <summary>
