@@ -38,7 +38,7 @@ Public Class frmDuplikatsuche
             If strNewPath.ToString.Trim.Contains("-") = True Then
                 Try
                     Dim strTeil As String
-                    strTeil = strNewPath.ToString.Substring(strNewPath.ToString.LastIndexOf("\") + 1)
+                    strTeil = Path.GetFileName(strNewPath)
                     Dim strPart As String = strTeil.Replace("-", "_")
                     My.Computer.FileSystem.RenameDirectory(strNewPath.ToString, strPart)
                     strNewPath = My.Computer.FileSystem.GetParentPath(strNewPath) & "\" & strPart
@@ -73,7 +73,7 @@ Public Class frmDuplikatsuche
                 For Each DirectoryName In directories
                     If DirectoryName.ToString.Trim.Contains("-") = True Then
                         Dim strTeil As String
-                        strTeil = DirectoryName.Substring(DirectoryName.LastIndexOf("\") + 1).ToString
+                        strTeil = Path.GetFileName(DirectoryName)
                         Dim strPart As String = strTeil.Replace("-", "_")
                         My.Computer.FileSystem.RenameDirectory(DirectoryName.ToString, strPart)
                     End If
@@ -105,7 +105,7 @@ Public Class frmDuplikatsuche
                             For Each subDirectoryName In directories_lvl_1
                                 If subDirectoryName.ToString.Trim.Contains("-") = True Then
                                     Dim strTeil As String
-                                    strTeil = subDirectoryName.Substring(subDirectoryName.LastIndexOf("\") + 1).ToString
+                                    strTeil = Path.GetFileName(subDirectoryName)
                                     Dim strPart As String = strTeil.Replace("-", "_")
                                     My.Computer.FileSystem.RenameDirectory(subDirectoryName.ToString, strPart)
                                 End If
@@ -131,7 +131,7 @@ Public Class frmDuplikatsuche
                                     For Each subsubDirectoryName In directories_lvl_2
                                         If subsubDirectoryName.ToString.Trim.Contains("-") = True Then
                                             Dim strTeil As String
-                                            strTeil = subsubDirectoryName.Substring(subsubDirectoryName.LastIndexOf("\") + 1).ToString
+                                            strTeil = Path.GetFileName(subsubDirectoryName)
                                             Dim strPart As String = strTeil.Replace("-", "_")
                                             My.Computer.FileSystem.RenameDirectory(subsubDirectoryName.ToString, strPart)
                                         End If
@@ -157,7 +157,7 @@ Public Class frmDuplikatsuche
                                             For Each subsubsubDirectoryName In directories_lvl_3
                                                 If subsubsubDirectoryName.ToString.Trim.Contains("-") = True Then
                                                     Dim strTeil As String
-                                                    strTeil = subsubsubDirectoryName.Substring(subsubsubDirectoryName.LastIndexOf("\") + 1).ToString
+                                                    strTeil = Path.GetFileName(subsubsubDirectoryName)
                                                     Dim strPart As String = strTeil.Replace("-", "_")
                                                     My.Computer.FileSystem.RenameDirectory(subsubsubDirectoryName.ToString, strPart)
                                                 End If
