@@ -294,9 +294,9 @@ Public Class frmDuplikatsuche
                         fsOut = File.Create(strStartPath & "Duplikat_OutOfMemoryException")
                     Catch ex As Exception
                     End Try
-                    ' One path per line. The resume splits on vbCrLf, which matches WriteLine's
-                    ' default line end.
-                    Dim sw As New StreamWriter(fsOut)
+                    ' One path per line. The resume splits on vbCrLf, so WriteLine ends each line
+                    ' with vbCrLf also where the system's line end is vbLf.
+                    Dim sw As New StreamWriter(fsOut) With {.NewLine = vbCrLf}
                     Try
                         For i = 0 To lstOutOfMemoryException.Count - 1
                             sw.WriteLine(lstOutOfMemoryException(i).ToString)
