@@ -71,7 +71,7 @@ Public Class frmDuplikatsuche
             If directories.Count > 0 Then
                 'alle Ordner umbenennen, die einen Bindestrich enthalten
                 For Each DirectoryName In directories
-                    If DirectoryName.ToString.Trim.Contains("-") = True Then
+                    If Path.GetFileName(DirectoryName).Contains("-") Then
                         Dim strTeil As String
                         strTeil = Path.GetFileName(DirectoryName)
                         Dim strPart As String = strTeil.Replace("-", "_")
@@ -103,7 +103,7 @@ Public Class frmDuplikatsuche
                         If directories_lvl_1.Count > 0 Then
                             'alle Ordner umbenennen, die einen Bindestrich enthalten
                             For Each subDirectoryName In directories_lvl_1
-                                If subDirectoryName.ToString.Trim.Contains("-") = True Then
+                                If Path.GetFileName(subDirectoryName).Contains("-") Then
                                     Dim strTeil As String
                                     strTeil = Path.GetFileName(subDirectoryName)
                                     Dim strPart As String = strTeil.Replace("-", "_")
@@ -129,7 +129,7 @@ Public Class frmDuplikatsuche
                                 If directories_lvl_2.Count > 0 Then
                                     'alle Ordner umbenennen, die einen Bindestrich enthalten
                                     For Each subsubDirectoryName In directories_lvl_2
-                                        If subsubDirectoryName.ToString.Trim.Contains("-") = True Then
+                                        If Path.GetFileName(subsubDirectoryName).Contains("-") Then
                                             Dim strTeil As String
                                             strTeil = Path.GetFileName(subsubDirectoryName)
                                             Dim strPart As String = strTeil.Replace("-", "_")
@@ -155,7 +155,7 @@ Public Class frmDuplikatsuche
                                         If directories_lvl_3.Count > 0 Then
                                             'alle Ordner umbenennen, die einen Bindestrich enthalten
                                             For Each subsubsubDirectoryName In directories_lvl_3
-                                                If subsubsubDirectoryName.ToString.Trim.Contains("-") = True Then
+                                                If Path.GetFileName(subsubsubDirectoryName).Contains("-") Then
                                                     Dim strTeil As String
                                                     strTeil = Path.GetFileName(subsubsubDirectoryName)
                                                     Dim strPart As String = strTeil.Replace("-", "_")
