@@ -256,12 +256,14 @@ Public Class JobModulTests
     End Sub
 
     <Fact>
-    Public Sub Duplikatsuche_ersetzt_Bindestriche_in_den_Ordnernamen()
-        Neuer_Ordner(Neuer_Ordner(Ordner & "Foto-Archiv/") & "Urlaub-2019/")
+    Public Sub Duplikatsuche_ersetzt_Bindestriche_nur_im_Namen_der_Ordner()
+        Dim reise = Neuer_Ordner(Ordner & "Foto-Archiv/Reise-2019/")
+        Neuer_Ordner(reise & "Tag-1/")
+        Neuer_Ordner(reise & "Strand/")
         Dim texte = Mit_Meldungen(Sub() Haupt.ToolStripButton2.PerformClick(),
-                                  bedienen:=Bedienen(Ordner & "Foto-Archiv", Im_Fenster(Of frmDuplikatsuche)(Sub(d) d.Button1.PerformClick())))
-        Assert.Equal("Der ausgewählte Ordner [" & Ordner.TrimEnd("/"c) & "\Foto_Archiv] enthält - mit Unterordnern - keine Fotos", texte.Last)
-        Assert.True(Directory.Exists(Ordner & "Foto_Archiv/Urlaub_2019"))
+                                  bedienen:=Bedienen(reise.TrimEnd("/"c), Im_Fenster(Of frmDuplikatsuche)(Sub(d) d.Button1.PerformClick())))
+        Assert.Equal("Der ausgewählte Ordner [" & Ordner & "Foto-Archiv\Reise_2019] enthält - mit Unterordnern - keine Fotos", texte.Last)
+        Assert.Equal({"Strand", "Tag_1"}, Directory.GetDirectories(Ordner & "Foto-Archiv/Reise_2019").Select(Function(d) Path.GetFileName(d)).OrderBy(Function(d) d))
     End Sub
 
     <Fact>
