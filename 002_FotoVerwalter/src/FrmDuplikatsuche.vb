@@ -38,7 +38,7 @@ Public Class frmDuplikatsuche
             If strNewPath.ToString.Trim.Contains("-") = True Then
                 Try
                     Dim strTeil As String
-                    strTeil = strNewPath.ToString.Substring(strNewPath.ToString.LastIndexOf("\") + 1)
+                    strTeil = Path.GetFileName(strNewPath)
                     Dim strPart As String = strTeil.Replace("-", "_")
                     My.Computer.FileSystem.RenameDirectory(strNewPath.ToString, strPart)
                     strNewPath = My.Computer.FileSystem.GetParentPath(strNewPath) & "\" & strPart
@@ -71,9 +71,9 @@ Public Class frmDuplikatsuche
             If directories.Count > 0 Then
                 'alle Ordner umbenennen, die einen Bindestrich enthalten
                 For Each DirectoryName In directories
-                    If DirectoryName.ToString.Trim.Contains("-") = True Then
+                    If Path.GetFileName(DirectoryName).Contains("-") Then
                         Dim strTeil As String
-                        strTeil = DirectoryName.Substring(DirectoryName.LastIndexOf("\") + 1).ToString
+                        strTeil = Path.GetFileName(DirectoryName)
                         Dim strPart As String = strTeil.Replace("-", "_")
                         My.Computer.FileSystem.RenameDirectory(DirectoryName.ToString, strPart)
                     End If
@@ -103,9 +103,9 @@ Public Class frmDuplikatsuche
                         If directories_lvl_1.Count > 0 Then
                             'alle Ordner umbenennen, die einen Bindestrich enthalten
                             For Each subDirectoryName In directories_lvl_1
-                                If subDirectoryName.ToString.Trim.Contains("-") = True Then
+                                If Path.GetFileName(subDirectoryName).Contains("-") Then
                                     Dim strTeil As String
-                                    strTeil = subDirectoryName.Substring(subDirectoryName.LastIndexOf("\") + 1).ToString
+                                    strTeil = Path.GetFileName(subDirectoryName)
                                     Dim strPart As String = strTeil.Replace("-", "_")
                                     My.Computer.FileSystem.RenameDirectory(subDirectoryName.ToString, strPart)
                                 End If
@@ -129,9 +129,9 @@ Public Class frmDuplikatsuche
                                 If directories_lvl_2.Count > 0 Then
                                     'alle Ordner umbenennen, die einen Bindestrich enthalten
                                     For Each subsubDirectoryName In directories_lvl_2
-                                        If subsubDirectoryName.ToString.Trim.Contains("-") = True Then
+                                        If Path.GetFileName(subsubDirectoryName).Contains("-") Then
                                             Dim strTeil As String
-                                            strTeil = subsubDirectoryName.Substring(subsubDirectoryName.LastIndexOf("\") + 1).ToString
+                                            strTeil = Path.GetFileName(subsubDirectoryName)
                                             Dim strPart As String = strTeil.Replace("-", "_")
                                             My.Computer.FileSystem.RenameDirectory(subsubDirectoryName.ToString, strPart)
                                         End If
@@ -155,9 +155,9 @@ Public Class frmDuplikatsuche
                                         If directories_lvl_3.Count > 0 Then
                                             'alle Ordner umbenennen, die einen Bindestrich enthalten
                                             For Each subsubsubDirectoryName In directories_lvl_3
-                                                If subsubsubDirectoryName.ToString.Trim.Contains("-") = True Then
+                                                If Path.GetFileName(subsubsubDirectoryName).Contains("-") Then
                                                     Dim strTeil As String
-                                                    strTeil = subsubsubDirectoryName.Substring(subsubsubDirectoryName.LastIndexOf("\") + 1).ToString
+                                                    strTeil = Path.GetFileName(subsubsubDirectoryName)
                                                     Dim strPart As String = strTeil.Replace("-", "_")
                                                     My.Computer.FileSystem.RenameDirectory(subsubsubDirectoryName.ToString, strPart)
                                                 End If
@@ -294,9 +294,9 @@ Public Class frmDuplikatsuche
                         fsOut = File.Create(strStartPath & "Duplikat_OutOfMemoryException")
                     Catch ex As Exception
                     End Try
-                    ' One path per line. The resume splits on vbCrLf, which matches WriteLine's
-                    ' default line end.
-                    Dim sw As New StreamWriter(fsOut)
+                    ' One path per line. The resume splits on vbCrLf, so WriteLine ends each line
+                    ' with vbCrLf also where the system's line end is vbLf.
+                    Dim sw As New StreamWriter(fsOut) With {.NewLine = vbCrLf}
                     Try
                         For i = 0 To lstOutOfMemoryException.Count - 1
                             sw.WriteLine(lstOutOfMemoryException(i).ToString)
