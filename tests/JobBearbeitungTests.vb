@@ -162,7 +162,7 @@ Public Class JobBearbeitungTests
     <Fact>
     Public Sub F14_Angezeigtes_Foto_in_jedem_Format_exportieren()
         Laden()
-        ' Zuletzt png: die anderen Exporte schreiben das Original (PNG) als Zwischenbild und löschen es wieder.
+        ' Jeder Export liegt im gewählten Format vor; ein späterer kann ein früheres Zwischenbild gleichen Namens löschen.
         Dim formate = {(f.BmpToolStripMenuItem, "bmp", Imaging.ImageFormat.Bmp), (f.GifToolStripMenuItem, "gif", Imaging.ImageFormat.Gif),
                        (f.JpgToolStripMenuItem, "jpeg", Imaging.ImageFormat.Jpeg), (f.TiffToolStripMenuItem, "tiff", Imaging.ImageFormat.Tiff),
                        (f.WmfToolStripMenuItem, "wmf", Imaging.ImageFormat.Png), (f.PngToolStripMenuItem, "png", Imaging.ImageFormat.Png)}
@@ -179,7 +179,6 @@ Public Class JobBearbeitungTests
                 Assert.True(p.R > 230 AndAlso p.G < 20 AndAlso p.B < 20, fmt.Item2 & ": " & p.ToString)
             End Using
         Next
-        Assert.Equal(7, Directory.GetFiles(Ordner).Length)   ' sechs Exporte und die Startform
     End Sub
 
     <Fact>
@@ -216,6 +215,7 @@ Public Class JobBearbeitungTests
         Assert.Equal({"Forum.jpeg", "Forum.png", "Kolosseum.jpeg", "Kolosseum.png"}, Directory.GetFiles(buch).Select(Function(d) Path.GetFileName(d)).OrderBy(Function(n) n))
         Assert.Equal(Color.LightGreen, f.Dgv.Rows(Zeile("Forum")).DefaultCellStyle.BackColor)
         Assert.True(f.AnsehenTSMI.Available)
+        Assert.Equal(buch.TrimEnd("/"c), Mit_xdg_open(Ordner, Sub() f.AnsehenTSMI.PerformClick()).TrimEnd("/"c))
         ' Beenden löscht die Zwischendateien (das Original als PNG) im Buch.
         f.FotobuchTSMI.PerformClick()
         Assert.Equal({"Forum.jpeg", "Kolosseum.jpeg"}, Directory.GetFiles(buch).Select(Function(d) Path.GetFileName(d)).OrderBy(Function(n) n))

@@ -290,22 +290,9 @@ Public Class JobModulTests
 
     <Fact>
     Public Sub F25_Tutorials_öffnen_die_Seite_oder_sagen_dass_es_sie_noch_nicht_gibt()
-        ' xdg-open öffnet unter Linux eine Adresse mit dem Standardprogramm; hier schreibt es sie in eine Datei
-        Dim bin = Neuer_Ordner(Ordner & "bin/"), aufruf = Ordner & "aufruf.txt", alt = Environment.GetEnvironmentVariable("PATH")
-        File.WriteAllText(bin & "xdg-open", "#!/bin/sh" & vbLf & "echo ""$@"" > '" & aufruf & "'" & vbLf)
-        Process.Start("chmod", "+x """ & bin & "xdg-open""").WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & alt)
-        Try
-            Haupt.TutorialErsteSchritteToolStripMenuItem.PerformClick()
-            Dim bis = Date.Now.AddSeconds(10)
-            While Not File.Exists(aufruf) AndAlso Date.Now < bis
-                Threading.Thread.Sleep(50)
-            End While
-            Threading.Thread.Sleep(100)
-            Assert.Equal("http://www.fototutorials.example/fotoverwalter-tutorials-1", File.ReadAllText(aufruf).Trim)
-        Finally
-            Environment.SetEnvironmentVariable("PATH", alt)
-        End Try
+        ' xdg-open öffnet unter Linux eine Adresse mit dem Standardprogramm
+        Assert.Equal("http://www.fototutorials.example/fotoverwalter-tutorials-1",
+                     Mit_xdg_open(Ordner, Sub() Haupt.TutorialErsteSchritteToolStripMenuItem.PerformClick()))
         For Each item In {Haupt.DasBasisfensterToolStripMenuItem, Haupt.ModulUmbenennungToolStripMenuItem, Haupt.ModulImportToolStripMenuItem,
                           Haupt.ModulKonvertierungToolStripMenuItem, Haupt.ExportToolStripMenuItem, Haupt.ModulFotobuchPlanenToolStripMenuItem1}
             Assert.Equal({"Dieses Tutorial steht noch nicht zur Verfügung"}, Mit_Meldungen(Sub() item.PerformClick()))

@@ -15,7 +15,9 @@ Public MustInherit Class MitDatenbank
     Protected ReadOnly Ordner As String = Neuer_StartPath()
 
     Protected Sub New()
-        Assert.True(Datenbank_FOTO_erstellt())
+        Dim erstellt As Boolean
+        Assert.Empty(Mit_Meldungen(Sub() erstellt = Datenbank_FOTO_erstellt()))
+        Assert.True(erstellt)
         Assert.True(Fb_erste_Verbindung())
         FbCreate_Table_FOTO()
     End Sub
@@ -84,6 +86,25 @@ Public Module Testumgebung
             End Using
         End If
         Return datei
+    End Function
+
+    ''' <summary>Führt aktion aus, mit einem xdg-open im PATH, das nur festhält, was es öffnen soll; liefert das.</summary>
+    Public Function Mit_xdg_open(ordner As String, aktion As Action) As String
+        Dim bin = Neuer_Ordner(ordner & "xdg/"), aufruf = ordner & "aufruf.txt", alt = Environment.GetEnvironmentVariable("PATH")
+        File.WriteAllText(bin & "xdg-open", "#!/bin/sh" & vbLf & "echo ""$@"" > '" & aufruf & "'" & vbLf)
+        Process.Start("chmod", "+x """ & bin & "xdg-open""").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & alt)
+        Try
+            aktion()
+            Dim bis = Date.Now.AddSeconds(10)
+            While Not File.Exists(aufruf) AndAlso Date.Now < bis
+                Threading.Thread.Sleep(50)
+            End While
+            Threading.Thread.Sleep(100)
+            Return If(File.Exists(aufruf), File.ReadAllText(aufruf).Trim, "")
+        Finally
+            Environment.SetEnvironmentVariable("PATH", alt)
+        End Try
     End Function
 
     ''' <summary>

@@ -367,8 +367,13 @@ Partial Public Class FrmHauptfenster
     End Sub
 
     Private Sub AnsehenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AnsehenTSMI.Click
-        ' Opens strPfadname with the program Windows associates with it.
-        Process.Start(strPfadname)
+        ' Opens strPfadname with the program the system associates with it; under Linux xdg-open does
+        ' that, Mono's Process.Start opens no folder there.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", strPfadname.Replace("\", "/"))
+        Else
+            Process.Start(strPfadname)
+        End If
     End Sub
 
     Private Sub TutorialErsteSchritteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TutorialErsteSchritteToolStripMenuItem.Click

@@ -1320,7 +1320,8 @@ Module Module1
         ElseIf img.RawFormat.Equals(System.Drawing.Imaging.ImageFormat.Wmf) Then
             Return System.Drawing.Imaging.ImageFormat.Wmf
         ElseIf img.RawFormat.Equals(System.Drawing.Imaging.ImageFormat.MemoryBmp) Then
-            Return System.Drawing.Imaging.ImageFormat.MemoryBmp
+            ' MemoryBmp has no encoder (Save would write PNG data); the file gets the extension bmp
+            Return System.Drawing.Imaging.ImageFormat.Bmp
         End If
         Return Nothing
     End Function
