@@ -74,4 +74,23 @@ Public Class DatenbankTests
         Assert.StartsWith("Die Datensicherung wurde erfolgreich ausgeführt", Backup(anderer.TrimEnd("/"c), True))
         Assert.Equal({heute}, Directory.GetFiles(anderer).Select(Function(d) Path.GetFileName(d)))
     End Sub
+
+    <Fact>
+    Public Sub Restore_spielt_die_Sicherung_aus_RestoreSource_zurück()
+        Foto_speichern("Reise", "Rom", "A", #2019-07-15 10:00#, Color.Red)
+        Dim quelle = Neuer_Ordner(Neuer_Ordner(Neuer_Ordner(Ordner & "Resources/") & "Datensicherung/") & "RestoreSource/")
+        Dim sicherung = Neuer_Ordner(Ordner & "Sicherung/")
+        Backup(sicherung.TrimEnd("/"c), True)
+        File.Copy(Directory.GetFiles(sicherung).Single, quelle & "FV_BACKUP_20240101.fbk")
+        Foto_speichern("Reise", "Rom", "B", #2019-07-16 10:00#, Color.Blue)
+        ' wie beim Start: noch keine Verbindung zur Datenbank
+        FbCn.Close()
+        FirebirdSql.Data.FirebirdClient.FbConnection.ClearAllPools()
+
+        Assert.Equal("Die Datenrücksicherung war erfolgreich", Mit_Meldungen(Sub() Restore(), DialogResult.Yes).Last)
+        Assert.Empty(Directory.GetFiles(quelle))
+        Assert.True(Fb_erste_Verbindung())
+        Assert.Equal(1, Anzahl("1 = 1"))
+        Assert.Equal(1, Anzahl("FOTO_NAME = 'A'"))
+    End Sub
 End Class

@@ -636,7 +636,7 @@ Module Module1
         With FbRestore
             .ConnectionString = FbConnectionstring.ToString
             Try
-                .BackupFiles.Add(New FbBackupFile(strBackupfileToRestore(0).ToString, 2048))
+                .BackupFiles.Add(New FbBackupFile(strBackupfileToRestore(0).ToString.Replace("\"c, Path.DirectorySeparatorChar), 2048))
             Catch ex As Exception
             End Try
             .Verbose = True
