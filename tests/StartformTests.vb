@@ -3,10 +3,11 @@ Imports System.Reflection
 Imports System.Reflection.Emit
 
 Public Class StartformTests
+    Inherits MitDatenbank
 
     <Fact>
     Public Sub L1_Startform_verschiebt_Release_und_startet_das_Programm()
-        Dim home = Neuer_Ordner(), start = Neuer_Ordner()
+        Dim home = Neuer_Ordner(), start = Ordner
         Dim registry = home & ".mono/registry/CurrentUser/software/norsania/fotoverwalter/"
         Directory.CreateDirectory(registry)
         File.WriteAllText(registry & "values.xml", "<values><value name=""StartPath"" type=""string"">" & start & "</value></values>")
@@ -24,16 +25,22 @@ Public Class StartformTests
                 Do Until File.Exists(start & "gestartet") OrElse Date.Now > bis
                     Threading.Thread.Sleep(200)
                 Loop
+                Assert.True(File.Exists(start & "gestartet"))
+                ' Zeigt sich das Hauptfenster des Programms, endet die Startform.
+                File.Copy(JobStartTests.Programmordner() & "FotoVerwalter Startform.exe", start & "FotoVerwalter Startform.exe")
+                Mit_Meldungen(Sub()
+                                  Call New FrmHauptfenster().Show()
+                                  Application.DoEvents()
+                              End Sub)
+                Assert.True(p.WaitForExit(10000))
             Finally
-                p.Kill()
+                If Not p.HasExited Then p.Kill()
             End Try
         End Using
 
-        Assert.True(File.Exists(start & "gestartet"))
         Assert.Empty(Directory.GetFiles(start & "Release"))
         Assert.Equal("neu", File.ReadAllText(start & "Hinweis.txt"))
         Directory.Delete(home, True)
-        Directory.Delete(start, True)
     End Sub
 
     ''' <summary>Ein kleines Programm, das beim Start die Datei marke anlegt.</summary>

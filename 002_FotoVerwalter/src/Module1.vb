@@ -1224,6 +1224,8 @@ Module Module1
         For Each p As Process In processes
             Try
                 If p.ProcessName.ToString.Trim.StartsWith(proc) Then p.Kill()
+                ' Unter Mono heißt jedes Programm wie die Laufzeit; seine .exe steht in der Befehlszeile
+                If Environment.OSVersion.Platform = PlatformID.Unix AndAlso File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(ChrW(0)).Any(Function(a) Path.GetFileName(a) = proc & ".exe") Then p.Kill()
             Catch ex As Exception
             End Try
         Next
