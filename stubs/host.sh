@@ -2,13 +2,15 @@
 # Stand-in for the Windows setup of FotoVerwalter (run as root, before the first start; may be run again):
 # installs what a run needs on Debian, starts Debian's Firebird 3.0 server with the SYSDBA password the
 # program connects with, lays out the Firebird 2.5 marker clsFirebird looks for (an empty file; the
-# server that answers is Firebird 3.0), and writes the registry value StartPath (HKCU, Mono's registry
-# in $HOME/.mono) pointing at the build output bin/ of this repository.
+# server that answers is Firebird 3.0), starts CUPS with a PDF printer as the default printer (stand-in
+# for a real printer: cups-pdf writes each print job as a PDF into PDF/ of the printing user's home in
+# /etc/passwd), and writes the registry value StartPath (HKCU, Mono's registry in $HOME/.mono) pointing
+# at the build output bin/ of this repository.
 set -e
 root=$(cd "$(dirname "$0")/.." && pwd)
 bin="$root/bin/"
 
-pkgs="mono-complete xvfb xauth firebird3.0-server xdotool imagemagick libimage-exiftool-perl acl openbox xdg-utils"
+pkgs="mono-complete xvfb xauth firebird3.0-server xdotool imagemagick libimage-exiftool-perl acl openbox xdg-utils cups printer-driver-cups-pdf poppler-utils"
 missing=$(for p in $pkgs; do dpkg-query -W -f='${Status}\n' "$p" 2>/dev/null | grep -q "ok installed" || echo "$p"; done)
 if [ -n "$missing" ]; then
     export DEBIAN_FRONTEND=noninteractive
@@ -24,6 +26,14 @@ if ! gsec -user sysdba -password masterkey -display sysdba >/dev/null 2>&1; then
     gsec -user sysdba -password "$old" -modify sysdba -pw masterkey
 fi
 sed -i 's/^ISC_PASSWORD=.*/ISC_PASSWORD="masterkey"/' "$pwfile"
+
+# printer: the queue PDF of cups-pdf, the default printer
+service cups start
+for i in $(seq 30); do lpstat -r >/dev/null 2>&1 && break; sleep 1; done
+if ! lpstat -p PDF >/dev/null 2>&1; then
+    lpadmin -p PDF -v cups-pdf:/ -E -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd
+fi
+lpadmin -d PDF
 
 # clsFirebird: <root of StartPath>\Program files\Firebird*\Firebird_2*\bin\fbserver.exe
 mkdir -p "/Program files/Firebird/Firebird_2_5/bin"

@@ -228,25 +228,35 @@ Public Class JobBearbeitungTests
         Auf_das_Bild()          ' bei laufenden Bildern (Standard) ohne Vollbild: PbxVollbild bleibt Nothing
         Dim gedruckt As New List(Of String)
         AddHandler f.PrintImage.BeginPrint, Sub(s, e) gedruckt.Add(f.PrintImage.DocumentName)
-        Dim vorschau As PrintPreviewDialog = Nothing
-        Mit_Meldungen(Sub() f.DruckvorschauToolStripMenuItem.PerformClick(), bedienen:=Schritte(Of Form)(
-            Sub(d) vorschau = TryCast(d, PrintPreviewDialog)))
-        ' Ohne Drucker (CUPS ohne Warteschlange) meldet Monos Vorschau das und zeigt keine Seite.
-        Assert.Same(f.PrintPreviewDialog1, vorschau)
-        Assert.Same(f.PrintImage, vorschau.Document)
-        Assert.NotEmpty(gedruckt)
-        gedruckt.Clear()
-        Assert.Empty(Mit_Meldungen(Sub() f.DruckenToolStripMenuItem.PerformClick()))
-        Assert.Equal({"Print Picture"}, gedruckt)
+        ' cups-pdf schreibt jeden Auftrag als PDF nach PDF/ im Home des Druckenden laut /etc/passwd.
+        Dim pdfs = File.ReadAllLines("/etc/passwd").Select(Function(z) z.Split(":"c)).First(Function(z) z(0) = Environment.UserName)(5) & "/PDF/"
+        For durchgang = 1 To 2
+            Dim vorschau As PrintPreviewDialog = Nothing
+            gedruckt.Clear()
+            Mit_Meldungen(Sub() f.DruckvorschauToolStripMenuItem.PerformClick(), bedienen:=Schritte(Of Form)(
+                Sub(d) vorschau = TryCast(d, PrintPreviewDialog)))
+            Assert.Same(f.PrintImage, vorschau.Document)
+            Assert.NotEmpty(gedruckt)
+            gedruckt.Clear()
+            Dim seit = Date.Now
+            Assert.Empty(Mit_Meldungen(Sub() f.DruckenToolStripMenuItem.PerformClick()))
+            Assert.Equal({"Print Picture"}, gedruckt)
 
-        ' Die Seite, die PrintPage zeichnet: das Foto auf Breite des Rands weniger 50, mittig am oberen Rand.
-        Using seite As New Bitmap(850, 1100), g = Graphics.FromImage(seite)
-            g.Clear(Color.White)
-            Dim e As New PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
-            GetType(PrintDocument).GetMethod("OnPrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PrintImage, {e})
-            Assert.Equal(Color.Red.ToArgb, seite.GetPixel(425, 300).ToArgb)
-            Assert.Equal(Color.White.ToArgb, seite.GetPixel(115, 300).ToArgb)
-            Assert.Equal(Color.White.ToArgb, seite.GetPixel(425, 95).ToArgb)
-        End Using
+            ' Die Seite: das rote Foto mittig am oberen Rand, darüber weiß.
+            Dim png = Ordner & "seite" & durchgang, bis = Date.Now.AddSeconds(30)
+            Do Until File.Exists(png & ".png") OrElse Date.Now > bis
+                Threading.Thread.Sleep(500)
+                For Each pdf In If(Directory.Exists(pdfs), Directory.GetFiles(pdfs, "*.pdf"), {}).Where(Function(d) File.GetLastWriteTime(d) >= seit AndAlso File.ReadAllText(d).TrimEnd.EndsWith("%%EOF"))
+                    Process.Start("pdftoppm", "-r 20 -png -singlefile """ & pdf & """ """ & png & """").WaitForExit()
+                    File.Delete(pdf)
+                Next
+            Loop
+            Assert.True(File.Exists(png & ".png"))
+            Using seite As New Bitmap(png & ".png")
+                Dim rot = seite.GetPixel(seite.Width \ 2, seite.Height \ 4), weiß = seite.GetPixel(seite.Width \ 2, 5)
+                Assert.True(rot.R > 200 AndAlso rot.G < 50 AndAlso rot.B < 50, rot.ToString)
+                Assert.True(weiß.R > 200 AndAlso weiß.G > 200 AndAlso weiß.B > 200, weiß.ToString)
+            End Using
+        Next
     End Sub
 End Class

@@ -183,7 +183,10 @@ Partial Public Class FrmHauptfenster
         Try
             With PrintPreviewDialog1
                 .Document = PrintImage
+                ' Die Vorschau lässt unter Mono ihren PrintController am Dokument; danach druckt es wieder mit seinem eigenen
+                Dim steuerung As Printing.PrintController = PrintImage.PrintController
                 .ShowDialog()
+                PrintImage.PrintController = steuerung
             End With
         Catch ex As Exception
 

@@ -324,7 +324,6 @@ Partial Public Class FrmHauptfenster
         'Druckt einen Rahmen um den Bildbereich
         picRectangle = New Rectangle(picRectangle.X - 1, picRectangle.Y - 1, picRectangle.Width + 1, picRectangle.Height + 1)
         g.DrawRectangle(Pens.Transparent, picRectangle)
-        g.Dispose()
 
     End Sub
 
