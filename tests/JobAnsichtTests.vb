@@ -209,6 +209,15 @@ Public Class JobAnsichtTests
         Call New FirebirdSql.Data.FirebirdClient.FbCommand("UPDATE FOTO SET SPEICHER_DATUM = '2020-01-02 08:00:00' WHERE FOTO_NAME IN ('B', 'D')", FbCn).ExecuteNonQuery()
         Öffnen()
 
+        ' Filter setzen ohne Angaben: kein Filter, die Suche bleibt bedienbar
+        f.BtnFilter.PerformClick()
+        Assert.Equal("Filter setzen", f.BtnFilter.Text)
+        f.CbxSuchfeld.SelectedIndex = 3     ' Fotoname
+        Assert.True(f.TbxSuchtext.Enabled)
+        f.TbxSuchtext.Text = "B"
+        Assert.Equal({"B"}, Namen())
+        f.TbxSuchtext.Text = ""
+
         f.RdbtnAufnahmetag.Checked = True
         f.DtpAufnahmetag.Value = #2019-07-15#
         Assert.Equal({"A", "C", "D"}, Namen())

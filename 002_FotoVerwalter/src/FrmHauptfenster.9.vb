@@ -167,6 +167,7 @@ Partial Public Class FrmHauptfenster
                         Dgv.ClearSelection()
                         .Text = "Filter setzen"
                         .ForeColor = Color.Black
+                        GbxSuche.Enabled = True
                     Else
                         dv.RowFilter = strFilter
                     End If

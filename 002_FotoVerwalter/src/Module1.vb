@@ -474,10 +474,12 @@ Module Module1
             ' libgdiplus (Mono) liest die EXIF-Daten nur beim Laden aus einer Datei, nicht aus einem Stream
             If Environment.OSVersion.Platform = PlatformID.Unix Then
                 Dim strTemp As String = Path.GetTempFileName
-                File.WriteAllBytes(strTemp, Bytes)
-                GetBmp = New Bitmap(strTemp)
-                File.Delete(strTemp)
-                Return GetBmp
+                Try
+                    File.WriteAllBytes(strTemp, Bytes)
+                    Return New Bitmap(strTemp)
+                Finally
+                    File.Delete(strTemp)
+                End Try
             End If
             Dim Tmp As MemoryStream = New MemoryStream(Bytes)
             Return New Bitmap(Tmp)
