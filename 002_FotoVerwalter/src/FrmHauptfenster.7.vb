@@ -236,56 +236,57 @@ Partial Public Class FrmHauptfenster
 
         Dim intID As Integer = CInt(Dgv.Rows(intRowindex).Cells(0).Value)
 
-        Dim frm As New frmBearbeitung(lstGruppen1, lstGruppen2, lstName,
-                                      Dgv.Rows(intRowindex).Cells("GRUPPE_1").Value.ToString,
-                                      Dgv.Rows(intRowindex).Cells("GRUPPE_2").Value.ToString,
-                                      Dgv.Rows(intRowindex).Cells("FOTO_NAME").Value.ToString,
-                                      Dgv.Rows(intRowindex).Cells("SCHLAGWOERTER").Value.ToString,
-                                      Dgv.Rows(intRowindex).Cells("AUFN_DATUM").Value.ToString)
-        frm.ShowDialog()
-        If frm._abbrechen = False Then
-            ' Grid aktualisieren
+        Using frm As New frmBearbeitung(lstGruppen1, lstGruppen2, lstName,
+                                        Dgv.Rows(intRowindex).Cells("GRUPPE_1").Value.ToString,
+                                        Dgv.Rows(intRowindex).Cells("GRUPPE_2").Value.ToString,
+                                        Dgv.Rows(intRowindex).Cells("FOTO_NAME").Value.ToString,
+                                        Dgv.Rows(intRowindex).Cells("SCHLAGWOERTER").Value.ToString,
+                                        Dgv.Rows(intRowindex).Cells("AUFN_DATUM").Value.ToString)
+            frm.ShowDialog()
+            If frm._abbrechen = False Then
+                ' Grid aktualisieren
+                Try
+                    Dgv.Rows(intRowindex).Cells("GRUPPE_1").Value = frm._strGruppe.ToString
+                    Dgv.Rows(intRowindex).Cells("GRUPPE_2").Value = frm._strUnterGruppe.ToString
+                    Dgv.Rows(intRowindex).Cells("FOTO_NAME").Value = frm._strBildname.ToString
+                    Dgv.Rows(intRowindex).Cells("SCHLAGWOERTER").Value = frm._strBildBeschreibung.ToString
+                Catch ex As Exception
+
+                End Try
+
+            Else
+                Exit Sub
+            End If
+
+
+            ' Datenbank aktualisieren
+            Dim objBildname As Object = DBNull.Value
+            Dim objBeschreibung As Object = DBNull.Value
+            If frm._strBildname.ToString.Trim.Length > 0 Then objBildname = frm._strBildname.ToString.Trim
+            If frm._strBildBeschreibung.ToString.Trim.Length > 0 Then objBeschreibung = frm._strBildBeschreibung.ToString.Trim
+
+            sql = "UPDATE FOTO SET GRUPPE_1 = @GRUPPE_1" &
+                  ",GRUPPE_2 = @GRUPPE_2" &
+                  ",FOTO_NAME = @FOTO_NAME" &
+                  ",SCHLAGWOERTER = @SCHLAGWOERTER" &
+                  " WHERE ID = @ID"
+            Fbcmd = New FbCommand(sql, FbCn)
+            Fbcmd.Parameters.AddWithValue("@GRUPPE_1", frm._strGruppe.ToString)
+            Fbcmd.Parameters.AddWithValue("@GRUPPE_2", frm._strUnterGruppe.ToString)
+            Fbcmd.Parameters.AddWithValue("@FOTO_NAME", objBildname)
+            Fbcmd.Parameters.AddWithValue("@SCHLAGWOERTER", objBeschreibung)
+            Fbcmd.Parameters.AddWithValue("@ID", intID)
             Try
-                Dgv.Rows(intRowindex).Cells("GRUPPE_1").Value = frm._strGruppe.ToString
-                Dgv.Rows(intRowindex).Cells("GRUPPE_2").Value = frm._strUnterGruppe.ToString
-                Dgv.Rows(intRowindex).Cells("FOTO_NAME").Value = frm._strBildname.ToString
-                Dgv.Rows(intRowindex).Cells("SCHLAGWOERTER").Value = frm._strBildBeschreibung.ToString
+                Fbcmd.ExecuteNonQuery()
             Catch ex As Exception
 
             End Try
 
-        Else
-            Exit Sub
-        End If
-
-
-        ' Datenbank aktualisieren
-        Dim objBildname As Object = DBNull.Value
-        Dim objBeschreibung As Object = DBNull.Value
-        If frm._strBildname.ToString.Trim.Length > 0 Then objBildname = frm._strBildname.ToString.Trim
-        If frm._strBildBeschreibung.ToString.Trim.Length > 0 Then objBeschreibung = frm._strBildBeschreibung.ToString.Trim
-
-        sql = "UPDATE FOTO SET GRUPPE_1 = @GRUPPE_1" &
-              ",GRUPPE_2 = @GRUPPE_2" &
-              ",FOTO_NAME = @FOTO_NAME" &
-              ",SCHLAGWOERTER = @SCHLAGWOERTER" &
-              " WHERE ID = @ID"
-        Fbcmd = New FbCommand(sql, FbCn)
-        Fbcmd.Parameters.AddWithValue("@GRUPPE_1", frm._strGruppe.ToString)
-        Fbcmd.Parameters.AddWithValue("@GRUPPE_2", frm._strUnterGruppe.ToString)
-        Fbcmd.Parameters.AddWithValue("@FOTO_NAME", objBildname)
-        Fbcmd.Parameters.AddWithValue("@SCHLAGWOERTER", objBeschreibung)
-        Fbcmd.Parameters.AddWithValue("@ID", intID)
-        Try
-            Fbcmd.ExecuteNonQuery()
-        Catch ex As Exception
-
-        End Try
-
-        ' Comboxboxen aktualisieren (nach der Datenbank, aus der sie geladen werden)
-        Call Combobox_Items_laden("GRUPPE_1", CbxGruppe1)
-        Call Combobox_Items_laden("GRUPPE_2", CbxGruppe2)
-        Call Combobox_Items_laden("FOTO_NAME", CbxName)
+            ' Comboxboxen aktualisieren (nach der Datenbank, aus der sie geladen werden)
+            Call Combobox_Items_laden("GRUPPE_1", CbxGruppe1)
+            Call Combobox_Items_laden("GRUPPE_2", CbxGruppe2)
+            Call Combobox_Items_laden("FOTO_NAME", CbxName)
+        End Using
     End Sub
 
     Private Sub CbxSuchfeld_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CbxSuchfeld.SelectedIndexChanged

@@ -251,18 +251,19 @@ Partial Public Class FrmHauptfenster
             ' Column 0 holds the photo ID passed to the group dialog.
             lstIDNeueGruppe.Add(Dgv.Rows(Dgv.SelectedRows(i).Index).Cells(0).Value)
         Next
-        Dim frm As New frmNeueGruppe(lstIDNeueGruppe)
-        frm.ShowDialog()
-        If Not frm.abbruch = True Then
-            Try
-                For i = 0 To Dgv.SelectedRows.Count - 1
-                    ' Only runs when the dialog was not cancelled; the new name is written into
-                    ' the GRUPPE_2 cells of the same selected rows.
-                    Dgv.Rows(Dgv.SelectedRows(i).Index).Cells("GRUPPE_2").Value = frm.NeuerName
-                Next
-            Catch ex As Exception
-            End Try
-        End If
+        Using frm As New frmNeueGruppe(lstIDNeueGruppe)
+            frm.ShowDialog()
+            If Not frm.abbruch = True Then
+                Try
+                    For i = 0 To Dgv.SelectedRows.Count - 1
+                        ' Only runs when the dialog was not cancelled; the new name is written into
+                        ' the GRUPPE_2 cells of the same selected rows.
+                        Dgv.Rows(Dgv.SelectedRows(i).Index).Cells("GRUPPE_2").Value = frm.NeuerName
+                    Next
+                Catch ex As Exception
+                End Try
+            End If
+        End Using
     End Sub
 #End Region
 
