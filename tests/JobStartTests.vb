@@ -193,11 +193,17 @@ Public Class JobHauptfensterTests
     Public Sub F29_Beenden_löscht_konvertierte_Dateien_und_wartet_auf_den_Download()
         Dim a = Testbild(Ordner & "a.bmp", Color.Red), b = Testbild(Ordner & "b.gif", Color.Blue)
         lstKonvertierteFotosLöschen.AddRange({a, b})
-        loopThread = New Thread(Sub() Thread.Sleep(1500))
+        ' Der Download meldet sich zum Schluss, wie UpdateDownload, über den Thread des Hauptfensters.
+        Dim gemeldet As Boolean
+        loopThread = New Thread(Sub()
+                                    Thread.Sleep(1500)
+                                    f.BeginInvoke(Sub() gemeldet = True).AsyncWaitHandle.WaitOne(10000)
+                                End Sub)
         loopThread.Start()
         Dim texte = Mit_Meldungen(Sub() f.TSBtnEnde.PerformClick())
         Assert.StartsWith("Ein FotoVerwalter-Update wird gerade heruntergeladen", Assert.Single(texte))
         Assert.False(loopThread.IsAlive)
+        Assert.True(gemeldet)
         Assert.False(File.Exists(a) OrElse File.Exists(b))
         Assert.True(f.IsDisposed)
     End Sub

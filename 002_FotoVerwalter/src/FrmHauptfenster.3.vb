@@ -55,9 +55,11 @@ Partial Public Class FrmHauptfenster
                 MsgBox("Ein FotoVerwalter-Update wird gerade heruntergeladen," & vbNewLine &
                        "danach wird das Programm automatisch geschlossen" & vbNewLine & vbNewLine &
                        "Die Installation erfolgt mit dem nächsten Programmstart")
-                ' This loop holds the closing on the UI thread until the download thread ends, so
-                ' the form does not respond meanwhile.
+                ' This loop holds the closing on the UI thread until the download thread ends. It
+                ' keeps handling messages, so the download's final message, shown on this thread, can
+                ' open and close.
                 While loopThread.IsAlive
+                    Application.DoEvents()
                 End While
             End If
         Catch ex As Exception

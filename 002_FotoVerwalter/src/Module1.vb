@@ -1147,12 +1147,14 @@ Module Module1
             'Eine Abschlussmeldung, wenn das Einzelsetup erstellt wurde**************************************
 
             Dim strMeldung As String = ""
+            'Die Meldung zeigt der Thread des Hauptfensters: unter Mono teilt sich eine zweite Meldungsschleife die X-Ereignisse mit ihm
+            Dim frmHaupt As Form = Application.OpenForms("FrmHauptfenster")
             If IsAdmin Then 'Aktueller Nutzer ist Admin
                 strMeldung = "Die neuste Version des Programms wurde erfolgreich heruntergeladen" & vbNewLine &
                     "und wird mit dem nächsten Programmstart installiert"
                 Dim frmMessage_Dupletten_loeschen As New frmMessage(strMeldung, 10)
                 frmMessage_Dupletten_loeschen.TopMost = True
-                frmMessage_Dupletten_loeschen.ShowDialog()
+                frmHaupt.Invoke(Sub() frmMessage_Dupletten_loeschen.ShowDialog(frmHaupt))
             Else
                 strMeldung = "Die neuste Version des Programms wurde erfolgreich heruntergeladen" & vbNewLine &
                     "und wird mit dem nächsten Programmstart installiert" & vbNewLine & vbNewLine &
@@ -1161,7 +1163,7 @@ Module Module1
                 "muss FotoVerwalter zur Aktualisierung von einem Nutzer mit Admin-Rechten gestartet werden!"
                 Dim frmMessage_Dupletten_loeschen As New frmMessage(strMeldung, 20)
                 frmMessage_Dupletten_loeschen.TopMost = True
-                frmMessage_Dupletten_loeschen.ShowDialog()
+                frmHaupt.Invoke(Sub() frmMessage_Dupletten_loeschen.ShowDialog(frmHaupt))
 
             End If
         Catch ex As Exception
