@@ -336,6 +336,19 @@ Public Class JobOnlineTests
         Assert.False(Directory.Exists(Ordner & "Release"))
     End Sub
 
+    <Fact>
+    Public Sub F27_Zweiter_Download_derselben_Datei_leert_den_ersten_nicht()
+        ' Update und Launcher-Download laden beide "FotoVerwalter Startform.exe"; solange einer schreibt, scheitert der andere.
+        Dim konto = Php_get_ftp("ftp_cynetor").Split("|"c)
+        Dim ziel = Ordner & "FotoVerwalter Startform.exe"
+        Using erster As New FileStream(ziel, FileMode.Create, FileAccess.Write, FileShare.None)
+            erster.Write({1, 2, 3}, 0, 3)
+            erster.Flush()
+            Assert.ThrowsAny(Of IOException)(Function() New Sftp(Ordner, "sftp.vendor.example", konto(0), konto(1), 22).DownloadFile("/resources/FotoVerwalterUpdate/FotoVerwalter Startform.exe", ziel))
+            Assert.Equal(3L, New FileInfo(ziel).Length)
+        End Using
+    End Sub
+
     Public Overrides Sub Dispose()
         blNetzwerkverbindung = False
         MyBase.Dispose()

@@ -29,7 +29,9 @@ Public Class Sftp
         Using client As New SftpClient(Me._host, Me._port, Me._user, Me._password)
             client.Connect()
             If Not client.Exists(remotePath) Then Return False
-            Using fs As FileStream = File.Create(localPath)
+            ' Mono kürzt mit File.Create die Datei, bevor es die Freigabe prüft: ein zweiter Download derselben Datei leerte den ersten
+            Using fs As New FileStream(localPath, FileMode.OpenOrCreate, FileAccess.Write, FileShare.None)
+                fs.SetLength(0)
                 client.DownloadFile(remotePath, fs)
             End Using
             client.Disconnect()
