@@ -40,8 +40,35 @@ Public Class StartformTests
 
         Assert.Empty(Directory.GetFiles(start & "Release"))
         Assert.Equal("neu", File.ReadAllText(start & "Hinweis.txt"))
+
+        ' Fehlt das Programm, meldet die Startform es und endet nach OK.
+        Dim leer = Neuer_Ordner()
+        File.WriteAllText(registry & "values.xml", "<values><value name=""StartPath"" type=""string"">" & leer & "</value></values>")
+        Using p = Process.Start(psi)
+            Try
+                Dim meldung = "", bis = Date.Now.AddSeconds(60)
+                Do While meldung = "" AndAlso Date.Now < bis
+                    Threading.Thread.Sleep(200)
+                    meldung = Xdotool("search --name ""^FotoVerwalter Startform$""")
+                Loop
+                Assert.NotEqual("", meldung)
+                Xdotool("key --window " & meldung.Split(CChar(vbLf))(0) & " Return")
+                Assert.True(p.WaitForExit(10000))
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Directory.Delete(leer, True)
         Directory.Delete(home, True)
     End Sub
+
+    Private Shared Function Xdotool(argumente As String) As String
+        Using p = Process.Start(New ProcessStartInfo("xdotool", argumente) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim ausgabe = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return ausgabe.Trim
+        End Using
+    End Function
 
     ''' <summary>Ein kleines Programm, das beim Start die Datei marke anlegt.</summary>
     Private Shared Sub Programm_erzeugen(datei As String, marke As String)

@@ -51,7 +51,9 @@ Public Class FormStartForm
         Try
             Process.Start(myProgram)
         Catch ex As Exception
-
+            ' Ohne gestartetes Programm beendet niemand die Startform: melden und schließen.
+            MsgBox("FotoVerwalter konnte nicht gestartet werden:" & vbCrLf & myProgram.FileName & vbCrLf & ex.Message, MsgBoxStyle.Critical)
+            Me.Close()
         End Try
 
     End Sub
