@@ -88,10 +88,10 @@ Public Class frmDevDevelopper
         FbDaLage = New FirebirdSql.Data.FirebirdClient.FbDataAdapter(sql, FbCn)
 
         Try
-            ' A failed query is ignored, and the grid then shows an empty table without a message.
+            ' A failed query is reported, and the grid then shows an empty table.
             FbDaLage.Fill(dt)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         Dim RandomBindingSource As New BindingSource
         RandomBindingSource.DataSource = dt
@@ -298,14 +298,14 @@ Public Class frmDevDevelopper
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Dim Nachricht As String = "Wenn Du fortfährst, werden alle Fotos in der Datenbank unwiderruflich gelöscht" & vbNewLine & vbNewLine & "Willst Du fortfahren?"
         If MessageBox.Show(Nachricht, "Achtung, es droht Datenverlust", MessageBoxButtons.YesNo, MessageBoxIcon.Error) = DialogResult.Yes Then
-            ' Only FOTO is cleared. DUPLETTEN and TEMP_DUPL_EX are left as they are, and a failure
-            ' is ignored without a message.
+            ' Only FOTO is cleared. DUPLETTEN and TEMP_DUPL_EX are left as they are; a failure
+            ' is reported.
             sql = "delete from FOTO"
             Fbcmd = New FirebirdSql.Data.FirebirdClient.FbCommand(sql, FbCn)
             Try
                 Fbcmd.ExecuteNonQuery()
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
 
         End If
