@@ -295,6 +295,30 @@ Public Class JobAnsichtTests
         Ungefähr(vorher.Width * 1.5, neu.Width)
         Ungefähr(vorher.Height * 2, neu.Height)
         Assert.Equal(f.ClientSize, f.SplitContainer3.Size)
+
+        ' Dieselbe Klasse an einer einfachen Form: GroupBox in einem Panel, TabControl auf einer
+        ' Registerkarte, das ausgenommene GbxLiter auf einer Registerkarte behält seine Maße.
+        Dim imPanel As New Button With {.Name = "BtnPanel", .Bounds = New Rectangle(10, 20, 40, 20)}
+        Dim imTab As New Button With {.Name = "BtnTab", .Bounds = New Rectangle(10, 20, 40, 20)}
+        Dim liter As New GroupBox With {.Name = "GbxLiter", .Bounds = New Rectangle(100, 20, 40, 20)}
+        Dim gbx As New GroupBox With {.Name = "Gbx"}, pnl As New Panel With {.Name = "Pnl", .Size = New Size(200, 150)}
+        Dim innen As New TabControl With {.Name = "TabInnen"}, außen As New TabControl With {.Name = "TabAußen", .Bounds = New Rectangle(200, 0, 200, 150)}
+        gbx.Controls.Add(imPanel)
+        pnl.Controls.Add(gbx)
+        innen.TabPages.Add("SeiteInnen", "")
+        innen.TabPages(0).Controls.Add(imTab)
+        außen.TabPages.Add("SeiteAußen", "")
+        außen.TabPages(0).Controls.AddRange({innen, liter})
+        Using g As New Form With {.ClientSize = New Size(400, 300)}
+            g.Controls.AddRange({pnl, außen})
+            Dim a As New clsAufloesung
+            a.addHashTable(g)
+            g.ClientSize = New Size(800, 600)
+            a.Anpassen(g)
+        End Using
+        Assert.Equal(New Rectangle(20, 40, 80, 40), imPanel.Bounds)
+        Assert.Equal(New Rectangle(20, 40, 80, 40), imTab.Bounds)
+        Assert.Equal(New Rectangle(100, 20, 40, 20), liter.Bounds)
     End Sub
 
     ' --- Regeln und Fehlerwege ---

@@ -161,7 +161,7 @@ Public Class clsAufloesung
                     Next
                 End If
 
-                ' Only the panel's direct children are rescaled in this branch.
+                ' For a GroupBox or Panel on the panel, two further levels are rescaled.
                 If TypeOf (ctrl_1) Is Panel Then
 
                     For Each ctrl_3 In ctrl_1.Controls 'alle Controls auf dem Form durchlaufen
@@ -175,8 +175,8 @@ Public Class clsAufloesung
                         ctrl_3.Height = Rec.Height / faktor_height
 
 
-                        If TypeOf (ctrl_2) Is GroupBox Then
-                            For Each ctrl_5 In ctrl_2.Controls 'alle Controls auf dem Form durchlaufen
+                        If TypeOf (ctrl_3) Is GroupBox Or TypeOf (ctrl_3) Is Panel Then
+                            For Each ctrl_5 In ctrl_3.Controls 'alle Controls auf dem Form durchlaufen
 
                                 '...und wieder auf die ursprünglichen Größen zurücksetzen
                                 Rec = htControls(ctrl_5.Name)
@@ -214,13 +214,16 @@ Public Class clsAufloesung
                     For Each ctrl_3 In ctrl_1.Controls
                         For Each ctrl_4 In ctrl_3.Controls  'alle Controls auf dem Form durchlaufen
 
-                            '...und wieder auf die ursprünglichen Größen zurücksetzen
-                            Rec = htControls(ctrl_4.Name)
+                            ' GbxLiter is not recorded by addHashTable and keeps its bounds.
+                            If Not ctrl_4.Name Is "GbxLiter" Then
+                                '...und wieder auf die ursprünglichen Größen zurücksetzen
+                                Rec = htControls(ctrl_4.Name)
 
-                            ctrl_4.Left = Rec.Left / faktor_width
-                            ctrl_4.Top = Rec.Top / faktor_height
-                            ctrl_4.Width = Rec.Width / faktor_width
-                            ctrl_4.Height = Rec.Height / faktor_height
+                                ctrl_4.Left = Rec.Left / faktor_width
+                                ctrl_4.Top = Rec.Top / faktor_height
+                                ctrl_4.Width = Rec.Width / faktor_width
+                                ctrl_4.Height = Rec.Height / faktor_height
+                            End If
                             ctrl_4.Refresh()
 
                             If TypeOf (ctrl_4) Is GroupBox Then
@@ -300,7 +303,7 @@ Public Class clsAufloesung
                                     ctrl_5.Refresh()
 
 
-                                    If TypeOf (ctrl_5) Is GroupBox Then
+                                    If TypeOf (ctrl_5) Is TabPage Then
                                         For Each ctrl_2 In ctrl_5.Controls 'alle Controls auf dem Form durchlaufen
 
                                             '...und wieder auf die ursprünglichen Größen zurücksetzen
@@ -456,7 +459,7 @@ Public Class clsAufloesung
 
                         End Try
 
-                        If TypeOf (ctrl_2) Is Panel Then
+                        If TypeOf (ctrl_2) Is Panel Or TypeOf (ctrl_2) Is GroupBox Then
                             For Each ctrl_3 In ctrl_2.Controls 'alle Controls auf dem Form durchlaufen
 
                                 Try
