@@ -105,10 +105,16 @@ Public Class clsFirebird
             If DienstListe.Item(i).ToLower.ToString.Trim.StartsWith("firebird") Then
                 Dim FB_Dienst As ServiceProcess.ServiceController = New ServiceProcess.ServiceController(DienstListe.Item(i).ToString)
                 If FB_Dienst.Status.Equals(ServiceProcess.ServiceControllerStatus.Stopped) Or FB_Dienst.Status.Equals(ServiceProcess.ServiceControllerStatus.StopPending) Then
-                    FB_Dienst.Start()
+                    ' Der Dienst ist beendet oder wird beendet: nicht starten, sondern das Ende abwarten
+                    Try
+                        FB_Dienst.WaitForStatus(ServiceProcess.ServiceControllerStatus.Stopped, New TimeSpan(0, 0, 30))
+                    Catch ex As Exception
+                        Return False
+                    End Try
                 Else
                     Try
                         FB_Dienst.Stop()
+                        FB_Dienst.WaitForStatus(ServiceProcess.ServiceControllerStatus.Stopped, New TimeSpan(0, 0, 30))
                         FB_Dienst.Refresh()
                         Return True
                     Catch ex As Exception
@@ -137,7 +143,7 @@ Public Class clsFirebird
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Info")
         End Try
-
+        Return DienstListe
 
     End Function
     ' Erkennt, ob der Firebird-Server bereits installiert ist
@@ -146,15 +152,20 @@ Public Class clsFirebird
         Dim objDirInfo() As System.IO.DirectoryInfo = Nothing
         Dim objFbInfo() As System.IO.DirectoryInfo = Nothing
         Dim DriveLetter As String = System.IO.Directory.GetDirectoryRoot(_appStartPath).TrimEnd("\"c, "/"c)
+        Dim Programme As String = DriveLetter & "\Program files"
 
         Try
-            objDirInfo = New System.IO.DirectoryInfo(DriveLetter & "\Program files").GetDirectories("*.*")
+            ' Der Server liegt im Programmordner des Systems (64 vor 32 Bit), sonst auf dem Laufwerk der Anwendung
+            For Each Ordner As String In {Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86), Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)}
+                If Ordner <> "" AndAlso System.IO.Directory.GetDirectories(Ordner, "Firebird*").Length > 0 Then Programme = Ordner
+            Next
+            objDirInfo = New System.IO.DirectoryInfo(Programme).GetDirectories("*.*")
             For i As Integer = 0 To objDirInfo.Length - 1
                 If objDirInfo(i).Name.Trim.ToLower.StartsWith("firebird") Then
-                    objFbInfo = New System.IO.DirectoryInfo(DriveLetter & "\Program files\" & objDirInfo(i).Name).GetDirectories("*.*")
+                    objFbInfo = New System.IO.DirectoryInfo(Programme & "\" & objDirInfo(i).Name).GetDirectories("*.*")
                     For j As Integer = 0 To objFbInfo.Length - 1
                         If objFbInfo(j).Name.ToString.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
-                            If My.Computer.FileSystem.FileExists(DriveLetter & "\Program files\" & objDirInfo(i).Name & "\" & objFbInfo(j).Name & "\bin\fbserver.exe") Then
+                            If My.Computer.FileSystem.FileExists(Programme & "\" & objDirInfo(i).Name & "\" & objFbInfo(j).Name & "\bin\fbserver.exe") Then
                                 Return 2
                             End If
                         End If
@@ -162,7 +173,7 @@ Public Class clsFirebird
                         If objFbInfo(j).Name.ToString.Trim.ToLower.StartsWith("firebird_3") Then ' Suche Version 3
                             For fb As Integer = 0 To objFbInfo.Length - 1
                                 If objFbInfo(fb).Name.ToString.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
-                                    If My.Computer.FileSystem.FileExists(DriveLetter & "\Program files\" & objDirInfo(i).ToString & "\" & objFbInfo(j).ToString & "\bin\fbserver.exe") Then
+                                    If My.Computer.FileSystem.FileExists(Programme & "\" & objDirInfo(i).Name & "\" & objFbInfo(fb).Name & "\bin\fbserver.exe") Then
                                         Return 2
                                     End If
                                 End If
@@ -307,6 +318,8 @@ Public Class clsFirebird
         End If
 
 fertig:
+        If rk2 IsNot Nothing Then rk2.Close()
+        If HKLM64 IsNot Nothing Then HKLM64.Close()
         ' Nichts gefunden??
         If ProgramIstInstalliert = "" Then
             MsgBox("Installation des Datenbank Servers wurde abgebrochen")
@@ -314,7 +327,7 @@ fertig:
         Else
             ' --------installer.exe entfernen ---------
             Try
-                My.Computer.FileSystem.DeleteFile(strStartPath & strFirebird64AktuellerInst_Name)
+                My.Computer.FileSystem.DeleteFile(strStartPath & If(Environment.Is64BitOperatingSystem, strFirebird64AktuellerInst_Name, strFirebird32AktuellerInst_Name))
             Catch ex As Exception
 
             End Try
