@@ -95,7 +95,7 @@ Public Class clsBilddrehen
 
         Public Function LaufBildGedreht(ByVal img As Image) As Bitmap
 
-            If Me._Image Is Nothing Then Return Nothing
+            If img Is Nothing Then Return Nothing
             Dim flip As RotateFlipType = RotateFlipType.RotateNoneFlipNone
             Dim strArray() As String = Nothing
             Dim strPos() As String = Nothing
