@@ -4,8 +4,9 @@ when it is online. Only the endpoints the program calls:
   switch.php?ind=11&table=ftp_cynetor|ftp_caudex -> "user|password" of the SFTP stand-in (file <dir>/account)
   switch_FotoVerwalter.php?ind=1&...   -> stores the registration as a row in <dir>/registrierungen.txt
                                           and answers that row
-Usage: python3 vendor_server.py <dir>   (listens on 127.0.0.1:80; started by vendor.sh)
+Usage: python3 vendor_server.py <dir>   (HTTPS on 127.0.0.1:443 with <dir>/web.crt and web.key; started by vendor.sh)
 """
+import ssl
 import sys
 from http.server import BaseHTTPRequestHandler, ThreadingHTTPServer
 from pathlib import Path
@@ -51,4 +52,8 @@ def read(name):
 
 
 if __name__ == "__main__":
-    ThreadingHTTPServer(("127.0.0.1", 80), Handler).serve_forever()
+    server = ThreadingHTTPServer(("127.0.0.1", 443), Handler)
+    tls = ssl.SSLContext(ssl.PROTOCOL_TLS_SERVER)
+    tls.load_cert_chain(DIR / "web.crt", DIR / "web.key")
+    server.socket = tls.wrap_socket(server.socket, server_side=True)
+    server.serve_forever()

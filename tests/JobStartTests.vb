@@ -264,7 +264,7 @@ Public Class Hersteller
     End Sub
 End Class
 
-''' <summary>Fernwartung und Update mit Internetverbindung (F26, F27).</summary>
+''' <summary>Registrierung beim Hersteller, Fernwartung und Update mit Internetverbindung (F2, F26, F27).</summary>
 Public Class JobOnlineTests
     Inherits MitDatenbank
     Implements IClassFixture(Of Hersteller)
@@ -291,6 +291,14 @@ Public Class JobOnlineTests
             Thread.Sleep(50)
         Loop
         Assert.False(t Is Nothing OrElse t.IsAlive)
+    End Sub
+
+    <Fact>
+    Public Sub F2_Registrierung_kommt_unverändert_beim_Hersteller_an()
+        ' Unter Windows ist die erste Adresse oft eine IPv6-Adresse mit Zonenindex.
+        Php_Produktregistrierung("FV_REGISTRIERUNG", "g-1", "fe80::1%12", "berta@example.org", "1", "16.12.2026")
+        Assert.EndsWith("FV_REGISTRIERUNG" & vbTab & "_GUID=g-1" & vbTab & "_IP=fe80::1%12" & vbTab & "_EMAIL=berta@example.org" & vbTab & "_REGISTRIERUNG=1" & vbTab & "_REG_DATUM=16.12.2026" & vbLf,
+                        File.ReadAllText(Hersteller.Verzeichnis & "registrierungen.txt"))
     End Sub
 
     <Fact>

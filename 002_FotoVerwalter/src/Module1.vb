@@ -164,7 +164,7 @@ Module Module1
 
     Public Function Php_get_ftp(table As String)
         myWebClient = New WebClient()
-        Dim url As String = "http://www.vendor.example/phpfiles/switch.php?ind=11&table=" + table + ""
+        Dim url As String = "https://www.vendor.example/phpfiles/switch.php?ind=11&table=" + table + ""
         Try
             myresult = myWebClient.DownloadString(url)
             Return myresult
@@ -1025,7 +1025,7 @@ Module Module1
     Private Function Ist_die_installierte_Version_die_neuste_Version() As Boolean
 
 
-        Dim strUrl As String = "http://www.vendor.example/phpfiles/get_fotoverwalter_version.php?"
+        Dim strUrl As String = "https://www.vendor.example/phpfiles/get_fotoverwalter_version.php?"
         Dim strVersion As String = ""
         Dim strVersionInstalled As String = ""
 
@@ -1205,7 +1205,7 @@ Module Module1
         Dim strInstalledVersion As String = intVersionString(1).ToString
 
         myWebClient = New WebClient()
-        Dim url As String = "http://www.vendor.example/phpfiles/CompareFotoVerwalterVersions.php?version=" + strInstalledVersion + ""
+        Dim url As String = "https://www.vendor.example/phpfiles/CompareFotoVerwalterVersions.php?version=" + strInstalledVersion + ""
         Try
             strVersion = myWebClient.DownloadString(url).Trim
         Catch ex As Exception
@@ -1254,7 +1254,7 @@ Module Module1
     Public Sub Php_Produktregistrierung(table As String, field1Value As String, field2Value As String, field3Value As String, field4Value As String, field5Value As String)
 
         myWebClient = New WebClient()
-        Dim url As String = "http://www.vendor.example/phpfiles/switch_FotoVerwalter.php?ind=1&table=" + table + "&field1=_GUID&fieldValue1=" + field1Value + "&field2=_IP&fieldValue2=" + field2Value + "&field3=_EMAIL&fieldValue3=" + field3Value + "&field4=_REGISTRIERUNG&fieldValue4=" + field4Value + "&field5=_REG_DATUM&fieldValue5=" + field5Value + ""
+        Dim url As String = "https://www.vendor.example/phpfiles/switch_FotoVerwalter.php?ind=1&table=" + table + "&field1=_GUID&fieldValue1=" + Uri.EscapeDataString(field1Value) + "&field2=_IP&fieldValue2=" + Uri.EscapeDataString(field2Value) + "&field3=_EMAIL&fieldValue3=" + Uri.EscapeDataString(field3Value) + "&field4=_REGISTRIERUNG&fieldValue4=" + Uri.EscapeDataString(field4Value) + "&field5=_REG_DATUM&fieldValue5=" + Uri.EscapeDataString(field5Value) + ""
         myresult = ""
         Try
             myresult = myWebClient.DownloadString(url).Trim
@@ -1265,7 +1265,7 @@ Module Module1
     'Email versenden
     Public Sub Php_sendmail(absender As String, an As String, betreff As String, nachricht As String)
         myWebClient = New WebClient()
-        Dim url As String = "http://www.vendor.example/phpfiles/SendMailFotoVerwalter.php?nachricht=" + nachricht + "&absender=" + absender + "&an=" + an + "&betreff=" + betreff + ""
+        Dim url As String = "https://www.vendor.example/phpfiles/SendMailFotoVerwalter.php?nachricht=" + Uri.EscapeDataString(nachricht) + "&absender=" + Uri.EscapeDataString(absender) + "&an=" + Uri.EscapeDataString(an) + "&betreff=" + Uri.EscapeDataString(betreff) + ""
         myresult = ""
         Try
             myresult = myWebClient.DownloadString(url).Trim

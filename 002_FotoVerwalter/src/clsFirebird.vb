@@ -346,6 +346,7 @@ fertig:
             strFtpUser = separatingStrings(0).Trim
             strFtpPassword = separatingStrings(1).Trim
         Catch ex As Exception
+            Return False
         End Try
 
         ' ------------------------------- FTP Zugangsdaten zusammenstellen - Download
@@ -386,7 +387,7 @@ fertig:
         Dim va As String
         Dim wreseau As New System.Net.WebClient
 
-        url = "http://downloads.example/phpfiles/switch.php?ind=11&table=" & table
+        url = "https://downloads.example/phpfiles/switch.php?ind=11&table=" & table
 
         Try
             va = wreseau.DownloadString(url)
