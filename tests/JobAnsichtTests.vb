@@ -93,6 +93,12 @@ Public Class JobAnsichtTests
         Assert.Equal("3 Unter-Gruppen", f.TSLAnzahlGruppe2.Text)
         Assert.Equal("3 Fotos", f.TSLAnzahlFotos.Text)
         Assert.Matches("^Ladezeit: \d+ mS$", f.TSLLadezeit.Text)
+
+        ' Ohne aktive Fotos: leere Tabelle, Tabelle und Filter werden wieder gezeigt
+        Call New FirebirdSql.Data.FirebirdClient.FbCommand("UPDATE FOTO SET AK_TIV = 0", FbCn).ExecuteNonQuery()
+        Assert.Empty(Mit_Meldungen(Sub() f.TSBLaden.PerformClick()))
+        Assert.Equal(0, f.Dgv.Rows.Count)
+        Assert.True(f.Dgv.Visible AndAlso f.GbxFilter.Visible)
     End Sub
 
     <Fact>
@@ -101,6 +107,13 @@ Public Class JobAnsichtTests
         Jpeg_speichern("A", Color.Red, "-Orientation#=6", "-Make=Testkamera")
         Jpeg_speichern("C", Color.Blue)
         Öffnen()
+
+        ' Im Exportmodus steht das Vorschaubild auf der Höhe der gewählten Zeile
+        f.ExportierenTSMI.PerformClick()
+        Zeile_klicken(Zeile("C"))
+        Dim neu = f.Controls.OfType(Of PictureBox).Single(Function(p) p.Name = "")
+        Assert.Equal(f.Dgv.GetCellDisplayRectangle(3, Zeile("C"), False).Top, neu.Top)
+        f.ExportierenTSMI.PerformClick()
 
         Zeile_klicken(Zeile("B"))
         Assert.True(f.Pbx0.Visible)

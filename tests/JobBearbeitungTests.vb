@@ -112,6 +112,21 @@ Public Class JobBearbeitungTests
         Dim r = f.Dgv.Rows(Zeile("Bogen"))
         Assert.Equal("VIA_APPIA", r.Cells("GRUPPE_2").Value)
         Assert.Contains("VIA_APPIA", f.CbxGruppe2.Items.Cast(Of Object).Select(Function(o) o.ToString))
+
+        ' Nimmt die Datenbank die Änderung nicht an (Verbindung verloren): Meldung, das Grid zeigt die gespeicherten Werte
+        Klick("Bogen", MouseButtons.Right)
+        texte = Mit_Meldungen(Sub() f.BearbeitenToolStripMenuItem.PerformClick(), bedienen:=Schritte(Of frmBearbeitung)(
+            Sub(d)
+                d.Button3.PerformClick()
+                d.TbxUntergruppeNeu.Text = "Forum"
+                d.TbxNameNeu.Text = "Tor"
+                FbCn.Close()
+                d.Button2.PerformClick()
+            End Sub))
+        If FbCn.State <> ConnectionState.Open Then FbCn.Open()
+        Assert.Contains(texte, Function(t) t.StartsWith("Die Änderungen konnten nicht gespeichert werden"))
+        Assert.Equal({"Bogen", "Forum", "Torte"}, Namen())
+        Assert.Equal("VIA_APPIA", f.Dgv.Rows(Zeile("Bogen")).Cells("GRUPPE_2").Value)
     End Sub
 
     <Fact>

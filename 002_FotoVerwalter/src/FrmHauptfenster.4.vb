@@ -153,6 +153,10 @@ Partial Public Class FrmHauptfenster
                 ' folder makes the later Item(0) throw into the outer Catch, and nothing is shown.
                 If idx = lst.Count Then
 
+                    ' The used-up images are released (also their files), except one still shown.
+                    For Each imgAlt As Image In lst
+                        If imgAlt IsNot PbxLaufbilder.Image Then imgAlt.Dispose()
+                    Next
                     lst = New List(Of Image)
                     Dim fileOriginals() As String = Nothing
                     fileOriginals = IO.Directory.GetFiles(strStartPath & "Laufbilder")
@@ -195,7 +199,7 @@ Partial Public Class FrmHauptfenster
 
                     ' Each new picture starts 15 lower than the last and wraps to 10 once it would
                     ' pass the panel bottom.
-                    If y > SplitContainer1.Panel2.Height - PbxLaufbilder.Width Then
+                    If y > SplitContainer1.Panel2.Height - PbxLaufbilder.Height Then
 
                         y = 10
 
@@ -222,7 +226,7 @@ Partial Public Class FrmHauptfenster
             Else
 
                 Dim img As Image = Nothing
-                PbxLaufbilder.SizeMode = AutoSizeMode
+                PbxLaufbilder.SizeMode = PictureBoxSizeMode.AutoSize
 
 
                 ' ImageList mode wraps the index before use, so the ImageList must hold at least
@@ -248,7 +252,7 @@ Partial Public Class FrmHauptfenster
                     PbxLaufbilder.Image = img
                     idx += 1
 
-                    If y > SplitContainer1.Panel2.Height - PbxLaufbilder.Width Then
+                    If y > SplitContainer1.Panel2.Height - PbxLaufbilder.Height Then
 
                         y = 10
 
@@ -300,18 +304,19 @@ Partial Public Class FrmHauptfenster
 
         Try
 
-            ' A failed fill is swallowed and leaves the table empty, so it ends in the exit below.
+            ' A failed fill is reported and leaves the table empty, so it ends in the exit below.
             FbDa.Fill(tblFotos)
 
         Catch ex As Exception
-
+            MsgBox("Die Fotos konnten nicht geladen werden" & vbNewLine & vbNewLine & ex.Message)
         End Try
 
         'Fehlerabfangen oder doch gleich was angenehmeres tun, zB. in die Tonne treten...
         If tblFotos.Rows.Count = 0 Then
 
-            ' Leaving here happens before Controls_einblenden, so the controls hidden at the start
-            ' stay hidden, and the grid keeps its previous source.
+            ' Without rows the grid is emptied, and the controls hidden at the start are shown again.
+            Dgv.DataSource = Nothing
+            Controls_einblenden()
             Me.Cursor = Cursors.Default
             Exit Sub
 
@@ -463,12 +468,13 @@ Partial Public Class FrmHauptfenster
 
         End If
 
-        ' The loop blocks the calling thread until the colouring thread has ended, so the wait
-        ' cursor stays until every duplicate row is coloured.
+        ' The loop runs the window's messages, among them the colouring the thread hands over,
+        ' until the colouring thread has ended, so the wait cursor stays until every duplicate
+        ' row is coloured.
         Dim thr As New Threading.Thread(AddressOf Zeilen_einfärben)
         thr.Start()
         Do Until thr.IsAlive = False
-
+            Application.DoEvents()
         Loop
 
         Me.Cursor = Cursors.Default
@@ -476,6 +482,12 @@ Partial Public Class FrmHauptfenster
     End Sub
 
     Private Sub Zeilen_einfärben()
+
+        ' Started as a thread, the work goes to the window's thread, which owns the grid.
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf Zeilen_einfärben))
+            Exit Sub
+        End If
 
         ' This counts duplicates over the whole table, not only active rows. If there are none the
         ' row loop is skipped. If the query fails, the error is swallowed and every row is still
@@ -525,7 +537,7 @@ Partial Public Class FrmHauptfenster
         thr.Start()
 
         Do Until thr.IsAlive = False
-
+            Application.DoEvents()
         Loop
 
         'Bei der Reinfolge etwas auswählen, so daß keine Zeile mehr markiert angezeigt wird

@@ -21,9 +21,11 @@ Partial Public Class FrmHauptfenster
 
             Try
                 ' Both images are cleared first so a failed load does not leave the previous row's
-                ' picture.
+                ' picture. The previous picture is released unless it is the last selected photo.
+                Dim imgAlt As Image = Pbx0.BackgroundImage
                 Pbx0.Image = Nothing
                 Pbx0.BackgroundImage = Nothing
+                If imgAlt IsNot Nothing AndAlso imgAlt IsNot LetztesAusgewähltesFoto Then imgAlt.Dispose()
 
                 ' The ID is passed as a parameter, not concatenated into the SQL text.
                 sql = "SELECT IMG_DATA FROM FOTO WHERE ID = @ID"
@@ -138,7 +140,7 @@ Partial Public Class FrmHauptfenster
             End Try
 
             With pbxNeu
-                .Location = New Point(intX, y)
+                .Location = New Point(intX, intY)
             End With
 
             sql = "SELECT IMG_DATA FROM FOTO WHERE ID = @ID"
@@ -162,7 +164,8 @@ Partial Public Class FrmHauptfenster
         End If
 
         'Das letzte angezeigte Foto, das im Panel1 angezeigt wird, in einer Variabeln sichern
-        LetztesAusgewähltesFoto = img
+        ' (bei mehreren gewählten Zeilen wird keines geladen, das bisherige bleibt)
+        If img IsNot Nothing Then LetztesAusgewähltesFoto = img
     End Sub
 
     ''' <summary>

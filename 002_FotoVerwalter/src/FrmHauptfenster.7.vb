@@ -11,7 +11,9 @@ Partial Public Class FrmHauptfenster
         Try
             Anzahl = CInt(Fbcmd.ExecuteScalar)
         Catch ex As Exception
-
+            MsgBox("Die Fotos konnten nicht geladen werden" & vbNewLine & vbNewLine & ex.Message)
+            Me.Cursor = Cursors.Default
+            Exit Sub
         End Try
 
 
@@ -68,6 +70,7 @@ Partial Public Class FrmHauptfenster
 
             If Dgv.Rows.Count = 0 Then
                 TSUnten.Hide()
+                Me.Cursor = Cursors.Default
 
             Else
                 CbxSuchfeld.Enabled = True
@@ -235,6 +238,9 @@ Partial Public Class FrmHauptfenster
         End If
 
         Dim intID As Integer = CInt(Dgv.Rows(intRowindex).Cells(0).Value)
+        ' Die gespeicherten Werte der Zeile, falls die Datenbank die Änderung nicht annimmt
+        Dim drZeile As DataRow = CType(Dgv.Rows(intRowindex).DataBoundItem, DataRowView).Row
+        Dim objGespeichert() As Object = drZeile.ItemArray
 
         Using frm As New frmBearbeitung(lstGruppen1, lstGruppen2, lstName,
                                         Dgv.Rows(intRowindex).Cells("GRUPPE_1").Value.ToString,
@@ -279,7 +285,9 @@ Partial Public Class FrmHauptfenster
             Try
                 Fbcmd.ExecuteNonQuery()
             Catch ex As Exception
-
+                ' Nicht gespeichert: das Grid zeigt wieder die gespeicherten Werte
+                drZeile.ItemArray = objGespeichert
+                MsgBox("Die Änderungen konnten nicht gespeichert werden" & vbNewLine & vbNewLine & ex.Message)
             End Try
 
             ' Comboxboxen aktualisieren (nach der Datenbank, aus der sie geladen werden)
@@ -315,7 +323,7 @@ Partial Public Class FrmHauptfenster
                     MsgBox("Wichtiger Hinweis: Es reicht aus, wenn Sie das Programm 'TeamViewer' starten, ohne es zu installieren")
                     z = Process.Start(strStartPath & strTeamviewerVersion)
                 Catch ex As Exception
-
+                    MsgBox("Die Datei [" & strTeamviewerVersion & "] konnte nicht gestartet werden." & vbNewLine & vbNewLine & ex.Message)
                 End Try
 
             Case Else
