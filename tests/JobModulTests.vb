@@ -237,10 +237,11 @@ Public Class JobModulTests
         Testbild(suche & "a.png", Color.Red)
         File.Copy(suche & "a.png", suche & "b.png")
         Testbild(unter & "c.png", Color.Blue)
+        File.WriteAllText(unter & "notiz.txt", "bleibt")
         Mit_Meldungen(Sub() Haupt.ToolStripButton2.PerformClick(),
                       bedienen:=Bedienen(suche.TrimEnd("/"c), Im_Fenster(Of frmDuplikatsuche)(Sub(d) d.Button1.PerformClick())))
         Assert.Equal({"b.png"}, Dateien(suche))
-        Assert.Equal({"c.png"}, Dateien(unter))
+        Assert.Equal({"c.png", "notiz.txt"}, Dateien(unter))
 
         ' Ein Lauf, der am Arbeitsspeicher scheiterte, hinterließ TEMP_DUPL_EX und die übrigen Pfade, wie er sie
         ' sammelt, zeilenweise im StartPath; nach dem Neustart setzt das neue Fenster fort
@@ -251,8 +252,29 @@ Public Class JobModulTests
         Mit_Meldungen(Sub() Haupt.ToolStripButton2.PerformClick(), bedienen:=Bedienen("", Im_Fenster(Of frmDuplikatsuche)(Sub(d) d.Button1.PerformClick())))
         Assert.False(File.Exists(Ordner & "Duplikat_OutOfMemoryException"))
         Assert.Equal({"b.png", "d.png", "e.png"}, Dateien(suche))
-        Assert.Empty(Dateien(unter))
+        Assert.Equal({"notiz.txt"}, Dateien(unter))
         Assert.Equal(3, CInt(New FbCommand("SELECT COUNT(*) FROM TEMP_DUPL_EX", FbCn).ExecuteScalar))
+
+        ' Fotos nur in Unterordnern: das Duplikat wird auch im anderen Ordner gelöscht
+        Dim baum = Neuer_Ordner(Ordner & "Baum/"), u1 = Neuer_Ordner(baum & "U1/"), u2 = Neuer_Ordner(baum & "U2/")
+        Testbild(u1 & "x.png", Color.Red)
+        File.Copy(u1 & "x.png", u2 & "y.png")
+        Global.FotoVerwalter.My.MyProject.Forms.frmDuplikatsuche = Nothing
+        Mit_Meldungen(Sub() Haupt.ToolStripButton2.PerformClick(),
+                      bedienen:=Bedienen(baum.TrimEnd("/"c), Im_Fenster(Of frmDuplikatsuche)(Sub(d) d.Button1.PerformClick())))
+        Assert.Equal(1, Dateien(u1).Length + Dateien(u2).Length)
+
+        ' Ein Unterordner, dessen neuer Name schon vergeben ist, bricht die Suche mit einer Meldung ab, und nichts wird gelöscht
+        Dim tag = Neuer_Ordner(u1 & "Tag_1/")
+        Neuer_Ordner(u1 & "Tag-1/")
+        Testbild(tag & "z.png", Color.Green)
+        File.Copy(tag & "z.png", baum & "w.png")
+        File.Copy(tag & "z.png", baum & "w2.png")
+        Dim texte = Mit_Meldungen(Sub() Haupt.ToolStripButton2.PerformClick(),
+                                  bedienen:=Bedienen(baum.TrimEnd("/"c), Im_Fenster(Of frmDuplikatsuche)(Sub(d) d.Button1.PerformClick())))
+        Assert.EndsWith("Der Vorgang wird abgebrochen", texte.Last)
+        Assert.Equal({"w.png", "w2.png"}, Dateien(baum))
+        Assert.Equal({"z.png"}, Dateien(tag))
     End Sub
 
     <Fact>

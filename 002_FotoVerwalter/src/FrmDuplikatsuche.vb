@@ -7,6 +7,10 @@ Public Class frmDuplikatsuche
     ''' </summary>
     Dim blFehlerbeseitigung As Boolean = False
     Dim ht As Hashtable
+    ''' <summary>
+    ''' Paths of the rows that Duplikate_löschen removes; Fotos_exportieren deletes these files.
+    ''' </summary>
+    Dim dtDuplikate As DataTable
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If blFehlerbeseitigung = True Then
             Call Fortführung_Migration_nach_Neustart()
@@ -69,22 +73,22 @@ Public Class frmDuplikatsuche
             ' are not collected.
             Dim directories As List(Of String) = New List(Of String)(System.IO.Directory.EnumerateDirectories(strNewPath.ToString))
             If directories.Count > 0 Then
-                'alle Ordner umbenennen, die einen Bindestrich enthalten
-                For Each DirectoryName In directories
-                    If Path.GetFileName(DirectoryName).Contains("-") Then
-                        Dim strTeil As String
-                        strTeil = Path.GetFileName(DirectoryName)
-                        Dim strPart As String = strTeil.Replace("-", "_")
-                        My.Computer.FileSystem.RenameDirectory(DirectoryName.ToString, strPart)
-                    End If
-                Next
-
-                ' Enumerated again because the renames above changed the paths, and the earlier
-                ' list would still hold the old names.
-                directories = New List(Of String)(System.IO.Directory.EnumerateDirectories(strNewPath.ToString))
-                ' One Try covers all subfolder levels: the first exception stops the scan, keeping
-                ' the paths found so far.
+                ' One Try covers the renames and all subfolder levels: the first exception ends the
+                ' run with a message, before anything is stored or deleted.
                 Try
+                    'alle Ordner umbenennen, die einen Bindestrich enthalten
+                    For Each DirectoryName In directories
+                        If Path.GetFileName(DirectoryName).Contains("-") Then
+                            Dim strTeil As String
+                            strTeil = Path.GetFileName(DirectoryName)
+                            Dim strPart As String = strTeil.Replace("-", "_")
+                            My.Computer.FileSystem.RenameDirectory(DirectoryName.ToString, strPart)
+                        End If
+                    Next
+
+                    ' Enumerated again because the renames above changed the paths, and the earlier
+                    ' list would still hold the old names.
+                    directories = New List(Of String)(System.IO.Directory.EnumerateDirectories(strNewPath.ToString))
                     For Each DirectoryName In directories
                         Speicherort = New DirectoryInfo(DirectoryName.ToString)
                         If Speicherort.GetFiles.Count > 0 Then
@@ -185,7 +189,10 @@ Public Class frmDuplikatsuche
                         End If
                     Next
                 Catch ex As Exception
-
+                    MsgBox("Der Ordner [" & strNewPath.ToString & "] konnte nicht vollständig durchsucht werden:" & vbCrLf & ex.Message & vbCrLf & vbCrLf &
+                           "Der Vorgang wird abgebrochen")
+                    sender.enabled = True
+                    Exit Sub
                 End Try
             End If
 
@@ -313,7 +320,7 @@ Public Class frmDuplikatsuche
                     End
                 End If
 
-                ' False means nothing was removed, so the export and its folder clearing are
+                ' False means nothing was removed, so the export and its deleting of files are
                 ' skipped and the files stay as they are.
                 If Duplikate_löschen() = False Then
                     lblHw.Text = ""
@@ -514,6 +521,14 @@ nextDatei:
         Catch ex As Exception
         End Try
 
+        'Pfade der Duplikate merken, nur diese Dateien löscht der Export
+        dtDuplikate = New DataTable
+        FbDa = New FbDataAdapter("SELECT PFAD FROM TEMP_DUPL_EX WHERE EXISTS (SELECT ID FROM TEMP_DUPL_EX Dup WHERE (TEMP_DUPL_EX.IMG_DATA = Dup.IMG_DATA) AND (TEMP_DUPL_EX.ID < Dup.ID))", FbCn)
+        Try
+            FbDa.Fill(dtDuplikate)
+        Catch ex As Exception
+        End Try
+
         'Duplikate löschen
         sql = "DELETE FROM TEMP_DUPL_EX WHERE EXISTS (SELECT ID FROM TEMP_DUPL_EX Dup WHERE (TEMP_DUPL_EX.IMG_DATA = Dup.IMG_DATA) AND (TEMP_DUPL_EX.ID < Dup.ID));"
         Fbcmd = New FbCommand(sql, FbCn)
@@ -567,19 +582,17 @@ nextDatei:
             Exit Sub
         End If
 
-        'Zuerst Zielordner leeren, falls er schon existiert
+        'Zuerst die Duplikate löschen, falls der Zielordner schon existiert
         Dim pfad As String = dt.Rows(0)(1).ToString.Trim
-        ' Only the parent folder of the first row's path is emptied, together with all its
-        ' subfolders. The files are deleted permanently, so this must run only after every photo
-        ' is stored in TEMP_DUPL_EX.
+        ' Only the files of the duplicates are deleted, in every folder; the other files stay,
+        ' and each unique photo is written over its own file below.
         Dim Reproduzierung_Ordner As String = My.Computer.FileSystem.GetParentPath(pfad)
         If Not My.Computer.FileSystem.DirectoryExists(Reproduzierung_Ordner) Then
             My.Computer.FileSystem.CreateDirectory(Reproduzierung_Ordner)
         Else
             Try
-                For Each liste As String In My.Computer.FileSystem.GetFiles _
-                   (Reproduzierung_Ordner, FileIO.SearchOption.SearchAllSubDirectories, "*.*")
-
+                For Each zeile As DataRow In dtDuplikate.Rows
+                    Dim liste As String = zeile(0).ToString.Trim
                     ' DeletePermanently bypasses the recycle bin. The Try encloses the whole loop,
                     ' so the first file that throws ends it and later files stay in place.
                     My.Computer.FileSystem.DeleteFile(liste, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
@@ -599,6 +612,8 @@ nextDatei:
             Try
                 Fotos = Fbcmd.ExecuteScalar
             Catch ex As Exception
+                ' Nothing is written for this row, and its file stays as it is.
+                Fotos = Nothing
             End Try
             imgOriginalbild = GetBmp(Fotos)
             If imgOriginalbild IsNot Nothing Then
