@@ -177,6 +177,7 @@ Public Class JobAnsichtTests
         Assert.Equal(New Size(größe.Height, größe.Width), voll.BackgroundImage.Size)
 
         f.NumericUpDown1.Value = 1
+        f.NumericUpDown1.DownButton()       ' 0 Sekunden lässt das Feld nicht zu
         f.BtnSlideshowStart.PerformClick()
         Assert.Equal(1000, f.TmrSlideshow.Interval)
         Assert.True(f.BtnSlideshowStop.Visible)
@@ -275,10 +276,12 @@ Public Class JobAnsichtTests
         Assert.Equal("&Tabelle zeigen", f.TSBTabelleAnzeigen.Text)
         Assert.False(f.Dgv.Visible)
         Assert.False(f.ExportierenTSMI.Enabled)
+        Assert.True(f.TmrLaufbilder.Enabled)            ' die laufenden Bilder sind eingeschaltet
         f.TSBTabelleAnzeigen.PerformClick()
         Assert.Equal("&Tabelle verbergen", f.TSBTabelleAnzeigen.Text)
         Assert.True(f.Dgv.Visible)
         Assert.True(f.ExportierenTSMI.Enabled)
+        Assert.False(f.TmrLaufbilder.Enabled)
     End Sub
 
     <Fact>

@@ -179,6 +179,10 @@ Public Class JobBearbeitungTests
                 Assert.True(p.R > 230 AndAlso p.G < 20 AndAlso p.B < 20, fmt.Item2 & ": " & p.ToString)
             End Using
         Next
+        ' Noch einmal, ohne die Zeile zu wechseln
+        File.Delete(Ordner & "Kolosseum.png")
+        Assert.Contains("Das Foto wurde erfolgreich reproduziert", Mit_Meldungen(Sub() f.PngToolStripMenuItem.PerformClick()))
+        Assert.True(File.Exists(Ordner & "Kolosseum.png"))
     End Sub
 
     <Fact>
@@ -231,6 +235,14 @@ Public Class JobBearbeitungTests
         ' cups-pdf schreibt jeden Auftrag als PDF nach PDF/ im Home des Druckenden laut /etc/passwd.
         Dim pdfs = File.ReadAllLines("/etc/passwd").Select(Function(z) z.Split(":"c)).First(Function(z) z(0) = Environment.UserName)(5) & "/PDF/"
         For durchgang = 1 To 2
+            If durchgang = 2 Then
+                ' Das Vollbild eines anderen Fotos, geschlossen über Lösen, wird nicht gedruckt
+                Klick("Forum", MouseButtons.Left)
+                GetType(Control).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Pbx0, {New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)})
+                f.FixierenToolStripMenuItem.PerformClick()
+                Klick("Kolosseum", MouseButtons.Left)
+                Auf_das_Bild()
+            End If
             Dim vorschau As PrintPreviewDialog = Nothing
             gedruckt.Clear()
             Mit_Meldungen(Sub() f.DruckvorschauToolStripMenuItem.PerformClick(), bedienen:=Schritte(Of Form)(

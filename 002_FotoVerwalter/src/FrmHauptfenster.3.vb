@@ -37,16 +37,16 @@ Partial Public Class FrmHauptfenster
 
     Private Sub FrmStart_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim i As Integer
-        ' The Try encloses the whole loop, so the first file that cannot be deleted ends it and
-        ' the remaining entries stay on disk.
+        ' A file that cannot be deleted, or is already gone, is skipped; the loop goes on with
+        ' the remaining entries.
         If lstKonvertierteFotosLöschen.Count > 0 Then
-            Try
-                For i = 0 To lstKonvertierteFotosLöschen.Count - 1
+            For i = 0 To lstKonvertierteFotosLöschen.Count - 1
+                Try
                     My.Computer.FileSystem.DeleteFile(
                         lstKonvertierteFotosLöschen(i).ToString)
-                Next
-            Catch ex As Exception
-            End Try
+                Catch ex As Exception
+                End Try
+            Next
         End If
         ' Without a network connection at load, loopThread is never started; IsAlive then throws,
         ' and the empty Catch lets closing go on.

@@ -82,6 +82,7 @@ Partial Public Class FrmHauptfenster
             Catch ex As Exception
 
             End Try
+            Fbcmd.Dispose()
 
             imgOriginalbild = GetBmp(buffer)
 
@@ -290,13 +291,13 @@ Partial Public Class FrmHauptfenster
 
             ' Deletes the temporary files recorded by Foto_konvertieren and starts a new list.
             If lstKonvertierteFotosLöschen.Count > 0 Then
-                Try
-                    For i As Integer = 0 To lstKonvertierteFotosLöschen.Count - 1
+                For i As Integer = 0 To lstKonvertierteFotosLöschen.Count - 1
+                    Try
                         My.Computer.FileSystem.DeleteFile(lstKonvertierteFotosLöschen.Item(i).ToString)
-                    Next
-                Catch ex As Exception
+                    Catch ex As Exception
 
-                End Try
+                    End Try
+                Next
                 lstKonvertierteFotosLöschen = New List(Of String)
             End If
         End If
@@ -349,13 +350,13 @@ Partial Public Class FrmHauptfenster
 
             'Löschen der bei läufender Fotobucherstellung anfallenden temporären JPG-Fotos
             If lstKonvertierteFotosLöschen.Count > 0 Then
-                Try
-                    For i As Integer = 0 To lstKonvertierteFotosLöschen.Count - 1
+                For i As Integer = 0 To lstKonvertierteFotosLöschen.Count - 1
+                    Try
                         My.Computer.FileSystem.DeleteFile(lstKonvertierteFotosLöschen.Item(i).ToString)
-                    Next
-                Catch ex As Exception
+                    Catch ex As Exception
 
-                End Try
+                    End Try
+                Next
                 lstKonvertierteFotosLöschen = New List(Of String)
             End If
         End If
@@ -404,7 +405,9 @@ Partial Public Class FrmHauptfenster
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
-            Using bmpImage As Image = imgOriginalbild
+            ' A copy: Foto_Reproduzieren disposes the image it gets, and imgOriginalbild is still
+            ' shown and exported again.
+            Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
                 ' File name is FOTO_NAME of the current row plus the extension found for the
@@ -463,7 +466,7 @@ Partial Public Class FrmHauptfenster
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
-            Using bmpImage As Image = imgOriginalbild
+            Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
                 Dim strDateiname As String = myDialog.SelectedPath.ToString & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
@@ -508,7 +511,7 @@ Partial Public Class FrmHauptfenster
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
-            Using bmpImage As Image = imgOriginalbild
+            Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
                 Dim strDateiname As String = myDialog.SelectedPath.ToString & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
@@ -552,7 +555,7 @@ Partial Public Class FrmHauptfenster
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
-            Using bmpImage As Image = imgOriginalbild
+            Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
 
@@ -596,7 +599,7 @@ Partial Public Class FrmHauptfenster
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
-            Using bmpImage As Image = imgOriginalbild
+            Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
 
@@ -641,7 +644,7 @@ Partial Public Class FrmHauptfenster
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
-            Using bmpImage As Image = imgOriginalbild
+            Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
 

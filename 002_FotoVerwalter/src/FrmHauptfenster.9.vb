@@ -439,10 +439,13 @@ Partial Public Class FrmHauptfenster
 
 
             Dim myCallback As New Image.GetThumbnailImageAbort(AddressOf ThumbnailCallback)
-            Dim myThumbnail As Image = imgOriginalbild.GetThumbnailImage(bmpBild.Width,
+            Dim myThumbnail As Image = bmpBild.GetThumbnailImage(bmpBild.Width,
                     bmpBild.Height, myCallback, IntPtr.Zero)
 
+            ' The previous thumbnail belongs to the box alone and is released.
+            Dim imgAlt As Image = PbxVollbild.BackgroundImage
             PbxVollbild.BackgroundImage = myThumbnail
+            If imgAlt IsNot Nothing Then imgAlt.Dispose()
         Catch ex As Exception
         End Try
 

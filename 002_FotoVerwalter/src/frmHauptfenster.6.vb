@@ -16,13 +16,14 @@ Partial Public Class FrmHauptfenster
         blFotoFixieren = True
 
         Try
-            ' The old box is removed from both possible parents and disposed, so repeated calls do
-            ' not stack boxes. On the first call there is no box yet, and the exception is
-            ' swallowed.
+            ' The old box is removed from both possible parents and disposed, with a full view's
+            ' thumbnail, so repeated calls do not stack boxes. On the first call there is no box
+            ' yet, and the exception is swallowed.
             SplitContainer1.Panel2.Controls.Remove(PbxVollbild)
 
             Me.Controls.Remove(PbxVollbild)
             PbxVollbild.Dispose()
+            If PbxVollbild.BackgroundImage IsNot Nothing Then PbxVollbild.BackgroundImage.Dispose()
         Catch ex As Exception
 
         End Try
@@ -59,8 +60,9 @@ Partial Public Class FrmHauptfenster
 
                 OSLinks = New Microsoft.VisualBasic.PowerPacks.OvalShape() With {.Anchor = AnchorStyles.Top, .BackgroundImage = My.Resources.arrow_Links, .BackgroundImageLayout = ImageLayout.Center, .Location = New Point(3, 6), .Name = "OSLinks", .Size = New Size(48, 48), .Visible = True}
                 OSRechts = New Microsoft.VisualBasic.PowerPacks.OvalShape() With {.Anchor = AnchorStyles.Top, .BackgroundImage = My.Resources.arrow_Rechts, .BackgroundImageLayout = ImageLayout.Center, .Location = New Point(51, 6), .Name = "OSRechts", .Size = New Size(48, 48), .Visible = True}
-                OSDelete = New Microsoft.VisualBasic.PowerPacks.OvalShape() With {.Anchor = AnchorStyles.Top, .BackgroundImage = My.Resources.delete_16x, .BackgroundImageLayout = ImageLayout.Stretch, .Location = New Point(111, 6), .Name = "OSDelete", .Size = New Size(48, 48), .Visible = True}
+                OSDelete = New Microsoft.VisualBasic.PowerPacks.OvalShape() With {.Anchor = AnchorStyles.Top, .BackgroundImage = My.Resources.delete_16x, .BackgroundImageLayout = ImageLayout.Stretch, .Location = New Point(27, 60), .Name = "OSDelete", .Size = New Size(48, 48), .Visible = True}
 
+                ' The container holds the two arrows side by side and the delete shape below them.
                 ShapeCont = New Microsoft.VisualBasic.PowerPacks.ShapeContainer() With {.Location = New Point(0, 0), .Margin = New System.Windows.Forms.Padding(0), .Name = "ShapeCont"}
                 ShapeCont.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {OSLinks, OSRechts, OSDelete})
                 ShapeCont.Size = New Size(103, 120)
@@ -80,9 +82,9 @@ Partial Public Class FrmHauptfenster
                 BtnSlideshowStart = New Button
                 BtnSlideshowStop = New Button
                 BtnDrehen = New Button
-                ' The slideshow interval in seconds. The decimal built from {4, 0, 0, 0} has the
-                ' value 4, so the default is 4 seconds.
-                NumericUpDown1 = New NumericUpDown With {.Font = New Font("Microsoft Sans Serif", 12, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte)), .Location = New Point(2, 2), .Name = "NumericUpDown1", .ReadOnly = False, .AutoSize = False, .Size = New Size(40, 40), .TabIndex = 3, .Value = New Decimal(New Integer() {4, 0, 0, 0})}
+                ' The slideshow interval in seconds, at least 1, as the timer takes no interval of 0.
+                ' The decimal built from {4, 0, 0, 0} has the value 4, so the default is 4 seconds.
+                NumericUpDown1 = New NumericUpDown With {.Font = New Font("Microsoft Sans Serif", 12, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte)), .Location = New Point(2, 2), .Name = "NumericUpDown1", .ReadOnly = False, .AutoSize = False, .Size = New Size(40, 40), .TabIndex = 3, .Minimum = 1, .Value = New Decimal(New Integer() {4, 0, 0, 0})}
                 BtnSlideshowStart.Location = New Point(NumericUpDown1.Right + 5, 2)
                 BtnSlideshowStart.Name = "BtnSlideshowStart"
                 BtnSlideshowStart.Size = New Size(90, 25)
@@ -136,8 +138,8 @@ Partial Public Class FrmHauptfenster
         ' The delete shape is hidden while the slideshow runs and shown again on stop.
         OSDelete.Hide()
 
-        ' Seconds to milliseconds, e.g. 4 gives 4000. The up-down text must be a whole number of
-        ' at least 1, because CInt and Timer.Interval reject anything else.
+        ' Seconds to milliseconds, e.g. 4 gives 4000. The up-down's minimum of 1 keeps the
+        ' interval above 0, which Timer.Interval rejects.
         TmrSlideshow.Interval = CInt(NumericUpDown1.Text.ToString.Trim) * 1000
         TmrSlideshow.Enabled = True
     End Sub
@@ -305,8 +307,9 @@ Partial Public Class FrmHauptfenster
 
         Dim img As Image
 
-        ' Before the first full view PbxVollbild is Nothing; then the small preview is printed.
-        If PbxVollbild IsNot Nothing AndAlso PbxVollbild.BackgroundImage IsNot Nothing Then
+        ' Only an open full view is printed. Before the first one PbxVollbild is Nothing, and a
+        ' closed one keeps its old photo; then the small preview is printed.
+        If PbxVollbild IsNot Nothing AndAlso PbxVollbild.Visible AndAlso PbxVollbild.BackgroundImage IsNot Nothing Then
             ' 50 less than the margin width leaves 25 units on each side. The full-screen image is
             ' preferred over the small preview.
             img = PicResizeByWidth(PbxVollbild.BackgroundImage, e.MarginBounds.Width - 50)
@@ -320,6 +323,7 @@ Partial Public Class FrmHauptfenster
         Dim picRectangle As New Rectangle(picSizePoint.X, picSizePoint.Y, img.Width, img.Height)
 
         g.DrawImage(img, picRectangle)
+        img.Dispose()
 
         'Druckt einen Rahmen um den Bildbereich
         picRectangle = New Rectangle(picRectangle.X - 1, picRectangle.Y - 1, picRectangle.Width + 1, picRectangle.Height + 1)
