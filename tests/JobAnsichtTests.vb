@@ -27,7 +27,7 @@ Public Class JobAnsichtTests
     ''' <summary>Speichert ein JPEG (mit den exiftool-Angaben exif) wie der Import in der Gruppe Reise/Rom.</summary>
     Private Sub Jpeg_speichern(name As String, farbe As Color, ParamArray exif() As String)
         Dim datei = Testbild(Ordner & name & ".jpg", farbe, If(exif.Length = 0, {"-Software=Test"}, exif))
-        Assert.True(Bild_erstmalig_speichern_Aufnahmedatum(datei, "'Reise'", "'Rom'", Literal(name), 2019, "'2019-07-15 10:00:00'", "NULL", "NULL", "NULL"))
+        Assert.True(Bild_erstmalig_speichern_Aufnahmedatum(datei, "Reise", "Rom", name, 2019, "2019-07-15 10:00:00", Nothing, Nothing, Nothing))
     End Sub
 
     Private Shared Sub Auslösen(ziel As Control, methode As String, Optional e As EventArgs = Nothing)

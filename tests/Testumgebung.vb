@@ -22,11 +22,11 @@ Public MustInherit Class MitDatenbank
         FbCreate_Table_FOTO()
     End Sub
 
-    ''' <summary>Speichert ein Foto wie der Import; Texte werden zu SQL-Literalen.</summary>
+    ''' <summary>Speichert ein Foto wie der Import.</summary>
     Protected Sub Foto_speichern(gruppe1 As String, gruppe2 As String, name As String, aufnahme As Date, farbe As Color)
         Dim datei = Testbild(Ordner & name.Replace("%", "_") & ".png", farbe)
-        Assert.True(Bild_erstmalig_speichern_Aufnahmedatum(datei, Literal(gruppe1), Literal(gruppe2), Literal(name), aufnahme.Year,
-                                                           "'" & aufnahme.ToString("yyyy-MM-dd HH:mm:ss") & "'", "NULL", "NULL", "NULL"))
+        Assert.True(Bild_erstmalig_speichern_Aufnahmedatum(datei, gruppe1, gruppe2, name, aufnahme.Year,
+                                                           aufnahme.ToString("yyyy-MM-dd HH:mm:ss"), Nothing, Nothing, Nothing))
     End Sub
 
     Protected Function Anzahl(bedingung As String) As Integer

@@ -746,17 +746,25 @@ Module Module1
                     "NOTIZEN," &
                     "IMG_DATA," &
                     "AK_TIV) " &
-                     "VALUES (" & strGruppe1 & "," &
-                     strGruppe2 & "," &
-                     bildname & "," &
-                     intJahr & "," &
-                     dtDatum & "," &
+                     "VALUES (@Gruppe1," &
+                     "@Gruppe2," &
+                     "@Bildname," &
+                     "@Jahr," &
+                     "@Datum," &
                      "NULL," &
-                        strHersteller & "," &
-                        strGerät & "," &
-                     strSuchbegriff & "," &
+                        "@Hersteller," &
+                        "@Geraet," &
+                     "@Suchbegriff," &
                      "NULL," &
                     "@Photo,1)", FbCn)
+        command.Parameters.AddWithValue("@Gruppe1", strGruppe1)
+        command.Parameters.AddWithValue("@Gruppe2", strGruppe2)
+        command.Parameters.AddWithValue("@Bildname", bildname)
+        command.Parameters.AddWithValue("@Jahr", intJahr)
+        command.Parameters.AddWithValue("@Datum", dtDatum)
+        command.Parameters.AddWithValue("@Hersteller", strHersteller)
+        command.Parameters.AddWithValue("@Geraet", strGerät)
+        command.Parameters.AddWithValue("@Suchbegriff", strSuchbegriff)
         command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
 
         Try
@@ -789,17 +797,25 @@ Module Module1
                     "NOTIZEN," &
                     "IMG_DATA," &
                     "AK_TIV) " &
-                     "VALUES (" & strGruppe1 & "," &
-                     strGruppe2 & "," &
-                     bildname & "," &
-                    intJahr & "," &
+                     "VALUES (@Gruppe1," &
+                     "@Gruppe2," &
+                     "@Bildname," &
+                    "@Jahr," &
                      "NULL," &
-                      dtDatum & "," &
-                     strHersteller & "," &
-                    strGerät & "," &
-                     strSuchbegriff & "," &
+                      "@Datum," &
+                     "@Hersteller," &
+                    "@Geraet," &
+                     "@Suchbegriff," &
                      "NULL," &
                     "@Photo,1)", FbCn)
+        command.Parameters.AddWithValue("@Gruppe1", strGruppe1)
+        command.Parameters.AddWithValue("@Gruppe2", strGruppe2)
+        command.Parameters.AddWithValue("@Bildname", bildname)
+        command.Parameters.AddWithValue("@Jahr", intJahr)
+        command.Parameters.AddWithValue("@Datum", dtDatum)
+        command.Parameters.AddWithValue("@Hersteller", strHersteller)
+        command.Parameters.AddWithValue("@Geraet", strGerät)
+        command.Parameters.AddWithValue("@Suchbegriff", strSuchbegriff)
         command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
         Try
             command.ExecuteNonQuery()
@@ -826,16 +842,24 @@ Module Module1
                     "NOTIZEN," &
                     "IMG_DATA," &
                     "AK_TIV) " &
-               "VALUES (" & strGruppe1 & "," &
-                     strGruppe2 & "," &
-                     bildname & "," &
-                     intJahr & "," &
-                      dtDatum & "," &
-                        strHersteller & "," &
-                        strGerät & "," &
-                     strSuchbegriff & "," &
+               "VALUES (@Gruppe1," &
+                     "@Gruppe2," &
+                     "@Bildname," &
+                     "@Jahr," &
+                      "@Datum," &
+                        "@Hersteller," &
+                        "@Geraet," &
+                     "@Suchbegriff," &
                      "NULL," &
                     "@Photo,1)", FbCn)
+        command.Parameters.AddWithValue("@Gruppe1", strGruppe1)
+        command.Parameters.AddWithValue("@Gruppe2", strGruppe2)
+        command.Parameters.AddWithValue("@Bildname", bildname)
+        command.Parameters.AddWithValue("@Jahr", intJahr)
+        command.Parameters.AddWithValue("@Datum", dtDatum)
+        command.Parameters.AddWithValue("@Hersteller", strHersteller)
+        command.Parameters.AddWithValue("@Geraet", strGerät)
+        command.Parameters.AddWithValue("@Suchbegriff", strSuchbegriff)
         command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
 
         Try

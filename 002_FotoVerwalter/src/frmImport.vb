@@ -40,10 +40,10 @@ Public Class frmImport
         BtnImportieren.Enabled = lstFotos.Count > 0
     End Sub
 
-    'Text als SQL-Literal: in Hochkommas mit verdoppelten Hochkommas, NULL wenn leer
+    'Text als SQL-Parameterwert: getrimmt, Nothing (NULL) wenn leer
     Private Function Sql_Text(strText As String) As String
-        If strText Is Nothing OrElse strText.Trim.Length = 0 Then Return "NULL"
-        Return "'" & strText.Trim.Replace("'", "''") & "'"
+        If strText Is Nothing OrElse strText.Trim.Length = 0 Then Return Nothing
+        Return strText.Trim
     End Function
 
     Private Sub BtnImportieren_Click(sender As Object, e As EventArgs) Handles BtnImportieren.Click
@@ -107,7 +107,7 @@ Public Class frmImport
                 End Select
             End If
 
-            Dim strDatum As String = "'" & dtAufnahme.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'"
+            Dim strDatum As String = dtAufnahme.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
             Dim strName As String = Sql_Text(Path.GetFileNameWithoutExtension(strFoto))
             Dim blGespeichert As Boolean
             If blSpeicherdatum Then
