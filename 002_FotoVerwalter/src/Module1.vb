@@ -491,8 +491,9 @@ Module Module1
     Public Function Foto_in_Array_umwandeln(ByVal filePath As String) As Byte()
         'Bildpfad in ein byte-Array umwandeln
         Dim imgData() As Byte = Nothing
+        Dim fStream As System.IO.FileStream = Nothing
         Try
-            Dim fStream As New System.IO.FileStream(filePath.Trim, IO.FileMode.Open, IO.FileAccess.Read)
+            fStream = New System.IO.FileStream(filePath.Trim, IO.FileMode.Open, IO.FileAccess.Read)
             Dim reader As New System.IO.BinaryReader(fStream)
             imgData = reader.ReadBytes(CInt(fStream.Length))
             reader.Close()
@@ -500,6 +501,8 @@ Module Module1
             reader.Dispose()
             fStream.Dispose()
         Catch ex As OutOfMemoryException
+        Finally
+            If fStream IsNot Nothing Then fStream.Dispose()
         End Try
         Return imgData
     End Function
@@ -728,8 +731,6 @@ Module Module1
                                               dtDatum As String, strHersteller As String, strGerät As String, strSuchbegriff As String) As Boolean
 
         Dim command As FbCommand
-        '' converts filePath as string in byte data type and store in photoBinary
-        Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
 
         ' sql Befehl zum laden der elemente in die tabelle
 
@@ -765,9 +766,11 @@ Module Module1
         command.Parameters.AddWithValue("@Hersteller", strHersteller)
         command.Parameters.AddWithValue("@Geraet", strGerät)
         command.Parameters.AddWithValue("@Suchbegriff", strSuchbegriff)
-        command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
 
         Try
+            '' converts filePath as string in byte data type and store in photoBinary
+            Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
+            command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
             command.ExecuteNonQuery()
             Return True
         Catch ex As Exception
@@ -780,7 +783,6 @@ Module Module1
                      dtDatum As String, strHersteller As String, strGerät As String, strSuchbegriff As String) As Boolean
 
         Dim command As FbCommand
-        Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
 
         ' sql Befehl zum laden der elemente in die tabelle
 
@@ -816,8 +818,9 @@ Module Module1
         command.Parameters.AddWithValue("@Hersteller", strHersteller)
         command.Parameters.AddWithValue("@Geraet", strGerät)
         command.Parameters.AddWithValue("@Suchbegriff", strSuchbegriff)
-        command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
         Try
+            Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
+            command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
             command.ExecuteNonQuery()
             Return True
         Catch ex As Exception
@@ -828,7 +831,6 @@ Module Module1
 
     Public Function Bild_in_Temptbl_speichern(photoFilePath As String, strGruppe1 As String, strGruppe2 As String, bildname As String, intJahr As Integer, dtDatum As String, strHersteller As String, strGerät As String, strSuchbegriff As String) As Boolean
         Dim command As FbCommand
-        Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
 
         command = New FbCommand("INSERT INTO DUPLETTEN (" &
                     "GRUPPE_1," &
@@ -860,9 +862,10 @@ Module Module1
         command.Parameters.AddWithValue("@Hersteller", strHersteller)
         command.Parameters.AddWithValue("@Geraet", strGerät)
         command.Parameters.AddWithValue("@Suchbegriff", strSuchbegriff)
-        command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
 
         Try
+            Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
+            command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
             command.ExecuteNonQuery()
             Return True
         Catch ex As Exception
