@@ -89,7 +89,7 @@ Module Module1
                 lng_Length = strInput.Length
                 If lng_Length <> 8 Then
                 Else
-                    If Not strInput.ToString.Trim.Contains(".") Or Not strInput.ToString.Trim.Contains("/") Then
+                    If Not strInput.ToString.Trim.Contains(".") And Not strInput.ToString.Trim.Contains("/") Then
                         strTempOutputString = strInput.ToString.Trim.Substring(0, 4).ToString & "/"
                         strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(4, 2).ToString & "/"
                         strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(6, 2).ToString
@@ -130,12 +130,12 @@ Module Module1
                 Dim lng_Length_ As Integer = strInput.Length
                 If lng_Length_ <> 8 Then
                 Else
-                    If Not strInput.ToString.Trim.Contains(".") Or Not strInput.ToString.Trim.Contains("/") Then
+                    If Not strInput.ToString.Trim.Contains(".") And Not strInput.ToString.Trim.Contains("/") Then
                         strTempOutputString = strInput.ToString.Trim.Substring(0, 4).ToString & "/"
                         strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(4, 2).ToString & "/"
                         strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(6, 2).ToString
+                        strInput = strTempOutputString
                     End If
-                    strInput = strTempOutputString
                 End If
             Catch ex As Exception
             End Try
@@ -589,8 +589,9 @@ Module Module1
     Private Function Verbindungsstring_feststellen() As String
         Try
             'Daten aus der Registry holen
-            BasisKey = My.Computer.Registry.CurrentUser.OpenSubKey(strRegPfad, True)
+            BasisKey = My.Computer.Registry.CurrentUser.OpenSubKey(strRegPfad)
             KeyName = BasisKey.Name
+            BasisKey.Close()
             key = "NETCn"
             Return Decrypt(CType(My.Computer.Registry.GetValue(KeyName, key, Nothing), String))
         Catch ex As Exception
@@ -709,7 +710,7 @@ Module Module1
         Try
             FbCn = New FbConnection(strCn)
         Catch ex As Exception
-            Return True
+            Return False
         End Try
 
         Try
@@ -1402,9 +1403,10 @@ Module Module1
             sDestFile += System.IO.Path.GetFileNameWithoutExtension(sSourceFile) & "." & nFormat.ToString.ToLower
         End If
 
+        Dim bm As Bitmap = Nothing
         Try
             ' GDI+ öffnet die Pfade selbst, unter Mono also ohne MONO_IOMAP: "\" wird hier zum Trennzeichen des Systems
-            Dim bm As Bitmap = New Bitmap(sSourceFile.Replace("\", Path.DirectorySeparatorChar))
+            bm = New Bitmap(sSourceFile.Replace("\", Path.DirectorySeparatorChar))
             bm.Save(sDestFile.Replace("\", Path.DirectorySeparatorChar), nFormat)
             bm.Dispose()
             sDestFile = Nothing
@@ -1412,6 +1414,7 @@ Module Module1
             nFormat = Nothing
             Return True
         Catch
+            If bm IsNot Nothing Then bm.Dispose()
             Return False
         End Try
 
