@@ -25,11 +25,30 @@ Public Class JobStartTests
             Assert.Contains(";Database=" & db & ";", Decrypt(netcn))
             Assert.Equal(15, Abfrage(db, "SELECT COUNT(*) FROM RDB$RELATION_FIELDS WHERE RDB$RELATION_NAME = 'FOTO'"))
 
-            ' Späterer Start: dieselbe Datenbank, fehlende Spalten werden ergänzt.
+            ' Späterer Start: dieselbe Datenbank, fehlende Spalten werden ergänzt; die dann geschriebene Sicherung
+            ' liegt zum Zurückschreiben nach dem Neustart bereit (der Firebird-Nutzer darf schreiben wie nach host.sh).
             Abfrage(db, "INSERT INTO FOTO (FOTO_NAME) VALUES ('bleibt')")
             Abfrage(db, "ALTER TABLE FOTO DROP FOTOBUCH")
-            Programm_starten(home, Function() Abfrage(db, "SELECT COUNT(*) FROM RDB$RELATION_FIELDS WHERE RDB$RELATION_NAME = 'FOTO' AND RDB$FIELD_NAME = 'FOTOBUCH'") = 1)
+            Process.Start("setfacl", "-R -m u:firebird:rwx -m d:u:firebird:rwx """ & start & """").WaitForExit()
+            Dim rücksicherung = start & "Resources/Datensicherung/RestoreSource/FV_BACKUP_" & Date.Now.ToString("yyyyMMdd") & ".fbk"
+            Programm_starten(home, Function() Abfrage(db, "SELECT COUNT(*) FROM RDB$RELATION_FIELDS WHERE RDB$RELATION_NAME = 'FOTO' AND RDB$FIELD_NAME = 'FOTOBUCH'") = 1 AndAlso
+                                              File.Exists(rücksicherung))
             Assert.Equal(1, Abfrage(db, "SELECT COUNT(*) FROM FOTO WHERE FOTO_NAME = 'bleibt'"))
+
+            ' Erster Start ohne StartPath in der Registry: der Programmordner ist der StartPath.
+            Dim programm = Neuer_Ordner(), home2 = Neuer_Ordner(), werte2 = home2 & werte.Substring(home.Length)
+            For Each d In Directory.GetFiles(Programmordner())
+                File.Copy(d, programm & Path.GetFileName(d))
+            Next
+            File.Copy(start & "FV_Reg", programm & "FV_Reg")
+            Directory.CreateDirectory(Path.GetDirectoryName(werte2))
+            File.WriteAllText(werte2, "<values></values>")
+            Programm_starten(home2, Function() File.ReadAllText(werte2).Contains("NETCn"), programm)
+            Dim ohne = XDocument.Load(werte2).Root.Elements
+            Assert.Equal(programm, ohne.Single(Function(e) e.@name = "StartPath").Value)
+            Assert.Contains(";Database=" & programm & "FOTO.FDB;", Decrypt(ohne.Single(Function(e) e.@name = "NETCn").Value))
+            Directory.Delete(home2, True)
+            Directory.Delete(programm, True)
         Finally
             If Not Firebird_läuft() Then Firebird("start")
             FbConnection.ClearAllPools()
@@ -67,9 +86,9 @@ Public Class JobStartTests
         Directory.Delete(ordner, True)
     End Sub
 
-    ''' <summary>Startet FotoVerwalter.exe wie README (eigenes HOME, eigenes TMPDIR für die Einzelinstanz) bis fertig gilt.</summary>
-    Private Shared Sub Programm_starten(home As String, fertig As Func(Of Boolean))
-        Dim psi As New ProcessStartInfo("mono", """" & Programmordner() & "FotoVerwalter.exe""") With {.UseShellExecute = False}
+    ''' <summary>Startet FotoVerwalter.exe (aus ordner, sonst dem Programmordner) wie README (eigenes HOME, eigenes TMPDIR für die Einzelinstanz) bis fertig gilt.</summary>
+    Private Shared Sub Programm_starten(home As String, fertig As Func(Of Boolean), Optional ordner As String = Nothing)
+        Dim psi As New ProcessStartInfo("mono", """" & If(ordner, Programmordner()) & "FotoVerwalter.exe""") With {.UseShellExecute = False}
         psi.EnvironmentVariables("HOME") = home
         psi.EnvironmentVariables("TMPDIR") = home
         psi.EnvironmentVariables("MONO_IOMAP") = "all"

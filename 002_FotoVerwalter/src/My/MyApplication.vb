@@ -22,10 +22,12 @@ Namespace My
             Try
                 If strStartPath Is Nothing Then
                     Try
+                        ' Unter Windows "\"; der Firebird-Server liest den Datenbankpfad so, wie er übergeben wird
+                        strStartPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & System.IO.Path.DirectorySeparatorChar
                         BasisKey = My.Computer.Registry.CurrentUser.OpenSubKey(strRegPfad)
                         KeyName = BasisKey.Name
                         key = "StartPath"
-                        My.Computer.Registry.SetValue(KeyName, key, System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\")
+                        My.Computer.Registry.SetValue(KeyName, key, strStartPath)
                         BasisKey.Close()
                     Catch mex As Exception
 
@@ -166,7 +168,7 @@ Namespace My
             End Try
             If iAnzahl > 0 Then
                 ' Backup erstellen:
-                If Not Backup(strStartPath.ToString & "Resources\Datensicherung", False).ToString.Trim.StartsWith("Die Datensicherung wurde erfolgreich ausgeführt") Then
+                If Backup(strStartPath.ToString & "Resources\Datensicherung", False).ToString.Trim.StartsWith("Die Datensicherung wurde erfolgreich ausgeführt") Then
                     ' Backupdatei kopieren
                     Dim dirinfo As DirectoryInfo
                     Dim strFileName As String = ""
