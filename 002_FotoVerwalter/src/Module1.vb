@@ -89,7 +89,7 @@ Module Module1
                 lng_Length = strInput.Length
                 If lng_Length <> 8 Then
                 Else
-                    If Not strInput.ToString.Trim.Contains(".") Or Not strInput.ToString.Trim.Contains("/") Then
+                    If Not strInput.ToString.Trim.Contains(".") And Not strInput.ToString.Trim.Contains("/") Then
                         strTempOutputString = strInput.ToString.Trim.Substring(0, 4).ToString & "/"
                         strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(4, 2).ToString & "/"
                         strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(6, 2).ToString
@@ -130,12 +130,12 @@ Module Module1
                 Dim lng_Length_ As Integer = strInput.Length
                 If lng_Length_ <> 8 Then
                 Else
-                    If Not strInput.ToString.Trim.Contains(".") Or Not strInput.ToString.Trim.Contains("/") Then
+                    If Not strInput.ToString.Trim.Contains(".") And Not strInput.ToString.Trim.Contains("/") Then
                         strTempOutputString = strInput.ToString.Trim.Substring(0, 4).ToString & "/"
                         strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(4, 2).ToString & "/"
                         strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(6, 2).ToString
+                        strInput = strTempOutputString
                     End If
-                    strInput = strTempOutputString
                 End If
             Catch ex As Exception
             End Try
@@ -491,8 +491,9 @@ Module Module1
     Public Function Foto_in_Array_umwandeln(ByVal filePath As String) As Byte()
         'Bildpfad in ein byte-Array umwandeln
         Dim imgData() As Byte = Nothing
+        Dim fStream As System.IO.FileStream = Nothing
         Try
-            Dim fStream As New System.IO.FileStream(filePath.Trim, IO.FileMode.Open, IO.FileAccess.Read)
+            fStream = New System.IO.FileStream(filePath.Trim, IO.FileMode.Open, IO.FileAccess.Read)
             Dim reader As New System.IO.BinaryReader(fStream)
             imgData = reader.ReadBytes(CInt(fStream.Length))
             reader.Close()
@@ -500,6 +501,8 @@ Module Module1
             reader.Dispose()
             fStream.Dispose()
         Catch ex As OutOfMemoryException
+        Finally
+            If fStream IsNot Nothing Then fStream.Dispose()
         End Try
         Return imgData
     End Function
@@ -586,8 +589,9 @@ Module Module1
     Private Function Verbindungsstring_feststellen() As String
         Try
             'Daten aus der Registry holen
-            BasisKey = My.Computer.Registry.CurrentUser.OpenSubKey(strRegPfad, True)
+            BasisKey = My.Computer.Registry.CurrentUser.OpenSubKey(strRegPfad)
             KeyName = BasisKey.Name
+            BasisKey.Close()
             key = "NETCn"
             Return Decrypt(CType(My.Computer.Registry.GetValue(KeyName, key, Nothing), String))
         Catch ex As Exception
@@ -706,7 +710,7 @@ Module Module1
         Try
             FbCn = New FbConnection(strCn)
         Catch ex As Exception
-            Return True
+            Return False
         End Try
 
         Try
@@ -728,8 +732,6 @@ Module Module1
                                               dtDatum As String, strHersteller As String, strGerät As String, strSuchbegriff As String) As Boolean
 
         Dim command As FbCommand
-        '' converts filePath as string in byte data type and store in photoBinary
-        Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
 
         ' sql Befehl zum laden der elemente in die tabelle
 
@@ -746,20 +748,30 @@ Module Module1
                     "NOTIZEN," &
                     "IMG_DATA," &
                     "AK_TIV) " &
-                     "VALUES (" & strGruppe1 & "," &
-                     strGruppe2 & "," &
-                     bildname & "," &
-                     intJahr & "," &
-                     dtDatum & "," &
+                     "VALUES (@Gruppe1," &
+                     "@Gruppe2," &
+                     "@Bildname," &
+                     "@Jahr," &
+                     "@Datum," &
                      "NULL," &
-                        strHersteller & "," &
-                        strGerät & "," &
-                     strSuchbegriff & "," &
+                        "@Hersteller," &
+                        "@Geraet," &
+                     "@Suchbegriff," &
                      "NULL," &
                     "@Photo,1)", FbCn)
-        command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
+        command.Parameters.AddWithValue("@Gruppe1", strGruppe1)
+        command.Parameters.AddWithValue("@Gruppe2", strGruppe2)
+        command.Parameters.AddWithValue("@Bildname", bildname)
+        command.Parameters.AddWithValue("@Jahr", intJahr)
+        command.Parameters.AddWithValue("@Datum", dtDatum)
+        command.Parameters.AddWithValue("@Hersteller", strHersteller)
+        command.Parameters.AddWithValue("@Geraet", strGerät)
+        command.Parameters.AddWithValue("@Suchbegriff", strSuchbegriff)
 
         Try
+            '' converts filePath as string in byte data type and store in photoBinary
+            Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
+            command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
             command.ExecuteNonQuery()
             Return True
         Catch ex As Exception
@@ -772,7 +784,6 @@ Module Module1
                      dtDatum As String, strHersteller As String, strGerät As String, strSuchbegriff As String) As Boolean
 
         Dim command As FbCommand
-        Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
 
         ' sql Befehl zum laden der elemente in die tabelle
 
@@ -789,19 +800,28 @@ Module Module1
                     "NOTIZEN," &
                     "IMG_DATA," &
                     "AK_TIV) " &
-                     "VALUES (" & strGruppe1 & "," &
-                     strGruppe2 & "," &
-                     bildname & "," &
-                    intJahr & "," &
+                     "VALUES (@Gruppe1," &
+                     "@Gruppe2," &
+                     "@Bildname," &
+                    "@Jahr," &
                      "NULL," &
-                      dtDatum & "," &
-                     strHersteller & "," &
-                    strGerät & "," &
-                     strSuchbegriff & "," &
+                      "@Datum," &
+                     "@Hersteller," &
+                    "@Geraet," &
+                     "@Suchbegriff," &
                      "NULL," &
                     "@Photo,1)", FbCn)
-        command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
+        command.Parameters.AddWithValue("@Gruppe1", strGruppe1)
+        command.Parameters.AddWithValue("@Gruppe2", strGruppe2)
+        command.Parameters.AddWithValue("@Bildname", bildname)
+        command.Parameters.AddWithValue("@Jahr", intJahr)
+        command.Parameters.AddWithValue("@Datum", dtDatum)
+        command.Parameters.AddWithValue("@Hersteller", strHersteller)
+        command.Parameters.AddWithValue("@Geraet", strGerät)
+        command.Parameters.AddWithValue("@Suchbegriff", strSuchbegriff)
         Try
+            Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
+            command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
             command.ExecuteNonQuery()
             Return True
         Catch ex As Exception
@@ -812,7 +832,6 @@ Module Module1
 
     Public Function Bild_in_Temptbl_speichern(photoFilePath As String, strGruppe1 As String, strGruppe2 As String, bildname As String, intJahr As Integer, dtDatum As String, strHersteller As String, strGerät As String, strSuchbegriff As String) As Boolean
         Dim command As FbCommand
-        Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
 
         command = New FbCommand("INSERT INTO DUPLETTEN (" &
                     "GRUPPE_1," &
@@ -826,19 +845,28 @@ Module Module1
                     "NOTIZEN," &
                     "IMG_DATA," &
                     "AK_TIV) " &
-               "VALUES (" & strGruppe1 & "," &
-                     strGruppe2 & "," &
-                     bildname & "," &
-                     intJahr & "," &
-                      dtDatum & "," &
-                        strHersteller & "," &
-                        strGerät & "," &
-                     strSuchbegriff & "," &
+               "VALUES (@Gruppe1," &
+                     "@Gruppe2," &
+                     "@Bildname," &
+                     "@Jahr," &
+                      "@Datum," &
+                        "@Hersteller," &
+                        "@Geraet," &
+                     "@Suchbegriff," &
                      "NULL," &
                     "@Photo,1)", FbCn)
-        command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
+        command.Parameters.AddWithValue("@Gruppe1", strGruppe1)
+        command.Parameters.AddWithValue("@Gruppe2", strGruppe2)
+        command.Parameters.AddWithValue("@Bildname", bildname)
+        command.Parameters.AddWithValue("@Jahr", intJahr)
+        command.Parameters.AddWithValue("@Datum", dtDatum)
+        command.Parameters.AddWithValue("@Hersteller", strHersteller)
+        command.Parameters.AddWithValue("@Geraet", strGerät)
+        command.Parameters.AddWithValue("@Suchbegriff", strSuchbegriff)
 
         Try
+            Dim photoBinary() As Byte = Foto_in_Array_umwandeln(photoFilePath)  'photoBinary enthält jetzt das BYTE-Array, das in der Tabelle
+            command.Parameters.Add("@Photo", FbDbType.Binary, photoBinary.Length).Value = photoBinary
             command.ExecuteNonQuery()
             Return True
         Catch ex As Exception
@@ -1375,9 +1403,10 @@ Module Module1
             sDestFile += System.IO.Path.GetFileNameWithoutExtension(sSourceFile) & "." & nFormat.ToString.ToLower
         End If
 
+        Dim bm As Bitmap = Nothing
         Try
             ' GDI+ öffnet die Pfade selbst, unter Mono also ohne MONO_IOMAP: "\" wird hier zum Trennzeichen des Systems
-            Dim bm As Bitmap = New Bitmap(sSourceFile.Replace("\", Path.DirectorySeparatorChar))
+            bm = New Bitmap(sSourceFile.Replace("\", Path.DirectorySeparatorChar))
             bm.Save(sDestFile.Replace("\", Path.DirectorySeparatorChar), nFormat)
             bm.Dispose()
             sDestFile = Nothing
@@ -1385,6 +1414,7 @@ Module Module1
             nFormat = Nothing
             Return True
         Catch
+            If bm IsNot Nothing Then bm.Dispose()
             Return False
         End Try
 
