@@ -3,7 +3,7 @@ Public Class FormStartForm
     Dim BasisKey As Microsoft.Win32.RegistryKey
     Dim KeyName As String ' Der Pfad zum Schlüssel
 
-    Dim colorCtlBackground5 As Color = Color.FromArgb(CType(CType(47, Byte), Integer), CType(CType(47, Byte), Integer), CType(CType(50, Byte), Integer))
+    Dim colorCtlBackground5 As Color = Color.FromArgb(47, 47, 50)
 
     Private Sub FormStartForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim ihrColor As System.Drawing.Color
