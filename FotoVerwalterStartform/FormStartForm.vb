@@ -6,9 +6,7 @@ Public Class FormStartForm
     Dim colorCtlBackground5 As Color = Color.FromArgb(47, 47, 50)
 
     Private Sub FormStartForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim ihrColor As System.Drawing.Color
-        ihrColor = colorCtlBackground5
-        Me.BackColor = ihrColor
+        Me.BackColor = colorCtlBackground5
         Me.Timer1.Enabled = True
 
         startpath = Get_Str_Value("Software\" & My.Application.Info.CompanyName & "\" _
@@ -16,11 +14,9 @@ Public Class FormStartForm
         ' StartPath must end with a backslash for these joins. An empty StartPath makes this the
         ' relative "Release\" under the working directory.
         Dim ReleaseFolder As String = startpath & "Release\"
-        Dim progs As New List(Of String)
 
         Try
             If My.Computer.FileSystem.DirectoryExists(ReleaseFolder) Then
-                Dim LeerFolder As String = ""
                 Dim NewSeasonDirectory As New IO.DirectoryInfo(ReleaseFolder)
                 If NewSeasonDirectory.GetFiles().Length > 0 Then
                     For Each f As IO.FileInfo In NewSeasonDirectory.GetFiles
