@@ -17,9 +17,9 @@ Public Class FormStartForm
 
         Try
             If My.Computer.FileSystem.DirectoryExists(ReleaseFolder) Then
-                Dim NewSeasonDirectory As New IO.DirectoryInfo(ReleaseFolder)
-                If NewSeasonDirectory.GetFiles().Length > 0 Then
-                    For Each f As IO.FileInfo In NewSeasonDirectory.GetFiles
+                Dim ReleaseVerzeichnis As New IO.DirectoryInfo(ReleaseFolder)
+                If ReleaseVerzeichnis.GetFiles().Length > 0 Then
+                    For Each f As IO.FileInfo In ReleaseVerzeichnis.GetFiles
                         Try
                             ' Overwrites any existing file in StartPath. A failure skips only this
                             ' file, and the loop continues with the next.
