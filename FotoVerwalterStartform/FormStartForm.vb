@@ -80,7 +80,7 @@ Public Class FormStartForm
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' Wraps at 100, the bar's default Maximum, which Value must not exceed.
         Me.PgBarScan.Value += 1
-        If Me.PgBarScan.Value >= 100 Then
+        If Me.PgBarScan.Value >= Me.PgBarScan.Maximum Then
             Me.PgBarScan.Value = 0
         End If
     End Sub
