@@ -13,7 +13,7 @@ Module Fotoordner
             .SelectedPath = If(strLetzterPfad = "", strStartPath, strLetzterPfad)
         }
         If ordner.ShowDialog() <> DialogResult.OK Then Return ""
-        strLetzterPfad = ordner.SelectedPath.ToString
+        strLetzterPfad = ordner.SelectedPath
         Return strLetzterPfad
     End Function
 
@@ -22,7 +22,7 @@ Module Fotoordner
         Dim lstFotos As New List(Of String)
         Try
             For Each Datei In New DirectoryInfo(strOrdner).GetFiles
-                Select Case Datei.Name.ToString.ToLower.Substring(Datei.Name.ToString.LastIndexOf(".") + 1).Trim
+                Select Case Datei.Name.ToLower.Substring(Datei.Name.LastIndexOf(".") + 1).Trim
                     Case "jpg", "bmp", "jpeg", "emf", "exif", "gif", "icon", "png", "tiff", "wmf"
                         lstFotos.Add(Datei.FullName)
                 End Select
