@@ -67,7 +67,6 @@ Public Class clsBilddrehen
             Dim strArray() As String = Nothing
             Dim strPos() As String = Nothing
             Dim img As Image
-            Dim flip As RotateFlipType = RotateFlipType.RotateNoneFlipNone
 
             Dim exifData = New EXIF_Metadaten(Me._Image)
             img = Me._Image
@@ -96,7 +95,6 @@ Public Class clsBilddrehen
         Public Function LaufBildGedreht(ByVal img As Image) As Bitmap
 
             If img Is Nothing Then Return Nothing
-            Dim flip As RotateFlipType = RotateFlipType.RotateNoneFlipNone
             Dim strArray() As String = Nothing
             Dim strPos() As String = Nothing
             Dim gImg As Image = img
