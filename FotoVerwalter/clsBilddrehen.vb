@@ -71,8 +71,8 @@ Public Class clsBilddrehen
             Dim exifData = New EXIF_Metadaten(Me._Image)
             img = Me._Image
             strArray = exifData.ToString.Trim.Split(New String() {vbCrLf}, StringSplitOptions.None)
-            strPos = strArray(3).ToString.Split(New String() {":"}, StringSplitOptions.None)
-            Select Case strPos(1).ToString.Trim
+            strPos = strArray(3).Split(New String() {":"}, StringSplitOptions.None)
+            Select Case strPos(1).Trim
                 Case "RightTop" '1 Rechtes Bild
                     Try
                         img.RotateFlip(System.Drawing.RotateFlipType.Rotate90FlipNone)
@@ -101,8 +101,8 @@ Public Class clsBilddrehen
 
             Dim exifData = New EXIF_Metadaten(img)
             strArray = exifData.ToString.Trim.Split(New String() {vbCrLf}, StringSplitOptions.None)
-            strPos = strArray(3).ToString.Split(New String() {":"}, StringSplitOptions.None)
-            Select Case strPos(1).ToString.Trim
+            strPos = strArray(3).Split(New String() {":"}, StringSplitOptions.None)
+            Select Case strPos(1).Trim
                 Case "RightTop" '1 Rechtes Bild
                     Try
                         gImg.RotateFlip(System.Drawing.RotateFlipType.Rotate90FlipNone)
