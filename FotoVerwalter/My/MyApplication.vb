@@ -168,16 +168,16 @@ Namespace My
             End Try
             If iAnzahl > 0 Then
                 ' Backup erstellen:
-                If Backup(strStartPath.ToString & "Resources\Datensicherung", False).ToString.Trim.StartsWith("Die Datensicherung wurde erfolgreich ausgeführt") Then
+                If Backup(strStartPath & "Resources\Datensicherung", False).Trim.StartsWith("Die Datensicherung wurde erfolgreich ausgeführt") Then
                     ' Backupdatei kopieren
                     Dim dirinfo As DirectoryInfo
                     Dim strFileName As String = ""
                     Try
-                        dirinfo = New DirectoryInfo(strStartPath.ToString() & "Resources\Datensicherung\Backups")
+                        dirinfo = New DirectoryInfo(strStartPath & "Resources\Datensicherung\Backups")
                         For Each mdrFileinfo In dirinfo.GetFiles()
                             strFileName = mdrFileinfo.Name
-                            If strFileName.ToString.Trim.StartsWith("FV_BACKUP_") Then
-                                My.Computer.FileSystem.CopyFile(strStartPath.ToString() & "Resources\Datensicherung\Backups\" & strFileName, strStartPath.ToString() & "Resources\Datensicherung\RestoreSource\" & strFileName)
+                            If strFileName.Trim.StartsWith("FV_BACKUP_") Then
+                                My.Computer.FileSystem.CopyFile(strStartPath & "Resources\Datensicherung\Backups\" & strFileName, strStartPath & "Resources\Datensicherung\RestoreSource\" & strFileName)
                                 blNeustartDB = True
                             End If
 
