@@ -67,13 +67,12 @@ Public Class clsBilddrehen
             Dim strArray() As String = Nothing
             Dim strPos() As String = Nothing
             Dim img As Image
-            Dim flip As RotateFlipType = RotateFlipType.RotateNoneFlipNone
 
             Dim exifData = New EXIF_Metadaten(Me._Image)
             img = Me._Image
             strArray = exifData.ToString.Trim.Split(New String() {vbCrLf}, StringSplitOptions.None)
-            strPos = strArray(3).ToString.Split(New String() {":"}, StringSplitOptions.None)
-            Select Case strPos(1).ToString.Trim
+            strPos = strArray(3).Split(New String() {":"}, StringSplitOptions.None)
+            Select Case strPos(1).Trim
                 Case "RightTop" '1 Rechtes Bild
                     Try
                         img.RotateFlip(System.Drawing.RotateFlipType.Rotate90FlipNone)
@@ -96,15 +95,14 @@ Public Class clsBilddrehen
         Public Function LaufBildGedreht(ByVal img As Image) As Bitmap
 
             If img Is Nothing Then Return Nothing
-            Dim flip As RotateFlipType = RotateFlipType.RotateNoneFlipNone
             Dim strArray() As String = Nothing
             Dim strPos() As String = Nothing
             Dim gImg As Image = img
 
             Dim exifData = New EXIF_Metadaten(img)
             strArray = exifData.ToString.Trim.Split(New String() {vbCrLf}, StringSplitOptions.None)
-            strPos = strArray(3).ToString.Split(New String() {":"}, StringSplitOptions.None)
-            Select Case strPos(1).ToString.Trim
+            strPos = strArray(3).Split(New String() {":"}, StringSplitOptions.None)
+            Select Case strPos(1).Trim
                 Case "RightTop" '1 Rechtes Bild
                     Try
                         gImg.RotateFlip(System.Drawing.RotateFlipType.Rotate90FlipNone)

@@ -3,12 +3,10 @@ Public Class FormStartForm
     Dim BasisKey As Microsoft.Win32.RegistryKey
     Dim KeyName As String ' Der Pfad zum Schlüssel
 
-    Dim colorCtlBackground5 As Color = Color.FromArgb(CType(CType(47, Byte), Integer), CType(CType(47, Byte), Integer), CType(CType(50, Byte), Integer))
+    Dim colorCtlBackground5 As Color = Color.FromArgb(47, 47, 50)
 
     Private Sub FormStartForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim ihrColor As System.Drawing.Color
-        ihrColor = colorCtlBackground5
-        Me.BackColor = ihrColor
+        Me.BackColor = colorCtlBackground5
         Me.Timer1.Enabled = True
 
         startpath = Get_Str_Value("Software\" & My.Application.Info.CompanyName & "\" _
@@ -16,14 +14,12 @@ Public Class FormStartForm
         ' StartPath must end with a backslash for these joins. An empty StartPath makes this the
         ' relative "Release\" under the working directory.
         Dim ReleaseFolder As String = startpath & "Release\"
-        Dim progs As New List(Of String)
 
         Try
             If My.Computer.FileSystem.DirectoryExists(ReleaseFolder) Then
-                Dim LeerFolder As String = ""
-                Dim NewSeasonDirectory As New IO.DirectoryInfo(ReleaseFolder)
-                If NewSeasonDirectory.GetFiles().Length > 0 Then
-                    For Each f As IO.FileInfo In NewSeasonDirectory.GetFiles
+                Dim ReleaseVerzeichnis As New IO.DirectoryInfo(ReleaseFolder)
+                If ReleaseVerzeichnis.GetFiles().Length > 0 Then
+                    For Each f As IO.FileInfo In ReleaseVerzeichnis.GetFiles
                         Try
                             ' Overwrites any existing file in StartPath. A failure skips only this
                             ' file, and the loop continues with the next.
@@ -84,7 +80,7 @@ Public Class FormStartForm
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         ' Wraps at 100, the bar's default Maximum, which Value must not exceed.
         Me.PgBarScan.Value += 1
-        If Me.PgBarScan.Value >= 100 Then
+        If Me.PgBarScan.Value >= Me.PgBarScan.Maximum Then
             Me.PgBarScan.Value = 0
         End If
     End Sub
