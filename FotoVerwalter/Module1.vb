@@ -69,10 +69,10 @@ Module Module1
 
         'Datum aus dem Namen aus dem Format yyyymmdd herausfiltern
         Try
-            strInput = InputString.ToString.Trim.Substring(0, 8)
-            strYear = strInput.ToString.Trim.Substring(0, 4) 'Jahr
-            strMonth = strInput.ToString.Trim.Substring(4, 2) 'Monat
-            strDay = strInput.ToString.Trim.Substring(6, 2) 'Tag
+            strInput = InputString.Trim.Substring(0, 8)
+            strYear = strInput.Trim.Substring(0, 4) 'Jahr
+            strMonth = strInput.Trim.Substring(4, 2) 'Monat
+            strDay = strInput.Trim.Substring(6, 2) 'Tag
             strInput = strYear & "/" + strMonth & "/" + strDay
             If Date.TryParse(strInput, datCheck) Then
                 Datum_aus_Fotonamen_auslesen = datCheck
@@ -89,10 +89,10 @@ Module Module1
                 lng_Length = strInput.Length
                 If lng_Length <> 8 Then
                 Else
-                    If Not strInput.ToString.Trim.Contains(".") And Not strInput.ToString.Trim.Contains("/") Then
-                        strTempOutputString = strInput.ToString.Trim.Substring(0, 4).ToString & "/"
-                        strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(4, 2).ToString & "/"
-                        strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(6, 2).ToString
+                    If Not strInput.Trim.Contains(".") And Not strInput.Trim.Contains("/") Then
+                        strTempOutputString = strInput.Trim.Substring(0, 4) & "/"
+                        strTempOutputString = strTempOutputString & strInput.Trim.Substring(4, 2) & "/"
+                        strTempOutputString = strTempOutputString & strInput.Trim.Substring(6, 2)
                         strInput = strTempOutputString
                     Else
                         If Date.TryParse(strInput, datCheck) Then
@@ -130,10 +130,10 @@ Module Module1
                 Dim lng_Length_ As Integer = strInput.Length
                 If lng_Length_ <> 8 Then
                 Else
-                    If Not strInput.ToString.Trim.Contains(".") And Not strInput.ToString.Trim.Contains("/") Then
-                        strTempOutputString = strInput.ToString.Trim.Substring(0, 4).ToString & "/"
-                        strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(4, 2).ToString & "/"
-                        strTempOutputString = strTempOutputString & strInput.ToString.Trim.Substring(6, 2).ToString
+                    If Not strInput.Trim.Contains(".") And Not strInput.Trim.Contains("/") Then
+                        strTempOutputString = strInput.Trim.Substring(0, 4) & "/"
+                        strTempOutputString = strTempOutputString & strInput.Trim.Substring(4, 2) & "/"
+                        strTempOutputString = strTempOutputString & strInput.Trim.Substring(6, 2)
                         strInput = strTempOutputString
                     End If
                 End If
@@ -309,7 +309,7 @@ Module Module1
 
         Dim sb As StringBuilder = New StringBuilder()
         sb.Append("GEN_")
-        sb.Append(Tabellenname.ToString)
+        sb.Append(Tabellenname)
         sb.Append("_ID")
         ' Commando erstellen
         Fbcmd = New FbCommand
@@ -336,7 +336,7 @@ Module Module1
         sb.Append(Tabellenname & "_BI")
         Dim sbGen As StringBuilder = New StringBuilder()
         sbGen.Append("GEN_")
-        sbGen.Append(Tabellenname.ToString)
+        sbGen.Append(Tabellenname)
         sbGen.Append("_ID")
 
         ' Commando erstellen
@@ -364,7 +364,7 @@ Module Module1
         Dim sb As StringBuilder = New StringBuilder()
         If startwert < 1 Then startwert = 1
         sb.Append("GEN_")
-        sb.Append(Tabellenname.ToString)
+        sb.Append(Tabellenname)
         sb.Append("_ID")
         ' Commando erstellen
         Fbcmd = New FbCommand
@@ -511,8 +511,8 @@ Module Module1
         Dim strJahr As String = Date.Now.Year
         Dim strMonat As String = Date.Now.Month
         Dim strTag As String = Date.Now.Day
-        If strMonat.ToString.Trim.Length = 1 Then strMonat = "0" & strMonat
-        If strTag.ToString.Trim.Length = 1 Then strTag = "0" & strTag
+        If strMonat.Trim.Length = 1 Then strMonat = "0" & strMonat
+        If strTag.Trim.Length = 1 Then strTag = "0" & strTag
         Dim strToday As String = strJahr & strMonat & strTag
         Dim strBackupFile As String = ""
         Dim strOutput As String = ""
@@ -560,7 +560,7 @@ Module Module1
                 End If
                 Return strOutput
             Catch ex As Exception
-                Return "Bei der Datensicherung ist ein Fehler aufgetreten" & vbNewLine & ex.Message.ToString
+                Return "Bei der Datensicherung ist ein Fehler aufgetreten" & vbNewLine & ex.Message
             End Try
         End With
     End Function
@@ -576,8 +576,8 @@ Module Module1
             Di = New IO.DirectoryInfo(strPath)
             For Each Fi In Di.GetFiles
                 strName = Fi.Name
-                If Not strName.ToString.Trim.Equals(strFilename.ToString.Trim) Then ' nur löschen, wenn nicht aktuelle Backupdatei
-                    If strName.ToString.Trim.StartsWith("FV_BACKUP_") Then My.Computer.FileSystem.DeleteFile(strPath & strName)
+                If Not strName.Trim.Equals(strFilename.Trim) Then ' nur löschen, wenn nicht aktuelle Backupdatei
+                    If strName.Trim.StartsWith("FV_BACKUP_") Then My.Computer.FileSystem.DeleteFile(strPath & strName)
                 End If
             Next
         Catch ex As Exception
@@ -610,23 +610,23 @@ Module Module1
 
         ' Datensicherung wählen
         Try
-            strBackupfileToRestore = Directory.GetFiles(strStartPath.ToString & "Resources\Datensicherung\RestoreSource")
+            strBackupfileToRestore = Directory.GetFiles(strStartPath & "Resources\Datensicherung\RestoreSource")
             intFileNumbers = strBackupfileToRestore.Length
             blReturn = intFileNumbers = 0
             If blReturn Then Exit Sub
 
             blReturn = intFileNumbers > 1
             If blReturn Then
-                MsgBox("Der Ordner " & strStartPath.ToString & "Resources\Datensicherung\RestoreSource enthält mehr als eine Backupdatei" & vbNewLine & vbNewLine & "Entferne alle Dateien mit Ausnahme der gewünschten Rücksicherungsdatei und starte das Programm neu")
+                MsgBox("Der Ordner " & strStartPath & "Resources\Datensicherung\RestoreSource enthält mehr als eine Backupdatei" & vbNewLine & vbNewLine & "Entferne alle Dateien mit Ausnahme der gewünschten Rücksicherungsdatei und starte das Programm neu")
                 End
             End If
         Catch ex As Exception
             Exit Sub
         End Try
         '*****************************************************************************
-        Dim strFile As String = My.Computer.FileSystem.GetName(strBackupfileToRestore(0).ToString)
-        Dim DInfo As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(strBackupfileToRestore(0).ToString)
-        If MessageBox.Show("Willst Du die Datenbank unwiderruflich mit der Sicherungsdatei " & strFile.ToString & " vom " & DInfo.LastWriteTime & " überschreiben ?", "Achtung", MessageBoxButtons.YesNo,
+        Dim strFile As String = My.Computer.FileSystem.GetName(strBackupfileToRestore(0))
+        Dim DInfo As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(strBackupfileToRestore(0))
+        If MessageBox.Show("Willst Du die Datenbank unwiderruflich mit der Sicherungsdatei " & strFile & " vom " & DInfo.LastWriteTime & " überschreiben ?", "Achtung", MessageBoxButtons.YesNo,
                         MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly, False) = Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
@@ -636,13 +636,13 @@ Module Module1
             .DataSource = "localhost",
             .UserID = "SYSDBA",
             .Password = "masterkey",
-            .Database = strStartPath.ToString & "FOTO.FDB"
+            .Database = strStartPath & "FOTO.FDB"
          }
 
         With FbRestore
             .ConnectionString = FbConnectionstring.ToString
             Try
-                .BackupFiles.Add(New FbBackupFile(strBackupfileToRestore(0).ToString.Replace("\"c, Path.DirectorySeparatorChar), 2048))
+                .BackupFiles.Add(New FbBackupFile(strBackupfileToRestore(0).Replace("\"c, Path.DirectorySeparatorChar), 2048))
             Catch ex As Exception
             End Try
             .Verbose = True
@@ -652,7 +652,7 @@ Module Module1
 
             Try
                 .Execute()
-                Backupfile_verschieben_Fibu(strFile.ToString, strStartPath.ToString & "Resources\Datensicherung")
+                Backupfile_verschieben_Fibu(strFile, strStartPath & "Resources\Datensicherung")
             Catch ex As Exception
                 MsgBox("Die Datenrücksicherung ist fehlgeschlagen")
             End Try
@@ -662,13 +662,13 @@ Module Module1
 
     Private Sub Backupfile_verschieben_Fibu(file As String, path As String)
         Try
-            My.Computer.FileSystem.CopyFile(path & "\RestoreSource\" & file.ToString, path & "\Backups\" & file.ToString, True)
+            My.Computer.FileSystem.CopyFile(path & "\RestoreSource\" & file, path & "\Backups\" & file, True)
             Try
-                RemoveWriteProtection(path & "\RestoreSource\" & file.ToString)
+                RemoveWriteProtection(path & "\RestoreSource\" & file)
             Catch ex As Exception
             End Try
-            Kill(path & "\RestoreSource\" & file.ToString)
-            RemoveWriteProtection(path & "\Backups\" & file.ToString)
+            Kill(path & "\RestoreSource\" & file)
+            RemoveWriteProtection(path & "\Backups\" & file)
             MsgBox("Die Datenrücksicherung war erfolgreich")
         Catch ex As Exception
             MsgBox("Die Datenrücksicherung ist fehlgeschlagen. " & ex.Message)
@@ -1075,13 +1075,13 @@ Module Module1
 
         'Versionsnummer auseinandernehmen und die Releasenummerab Index2 auslesen
         Try
-            arrVersion = strVersion.ToString.Trim.Split(New String() {"."}, StringSplitOptions.RemoveEmptyEntries)
+            arrVersion = strVersion.Trim.Split(New String() {"."}, StringSplitOptions.RemoveEmptyEntries)
             intVersionNumber = arrVersion(2)
         Catch ex As Exception
             Return True
         End Try
         Try
-            arrInstalledVersion = strVersionInstalled.ToString.Trim.Split(New String() {"."}, StringSplitOptions.RemoveEmptyEntries)
+            arrInstalledVersion = strVersionInstalled.Trim.Split(New String() {"."}, StringSplitOptions.RemoveEmptyEntries)
             intInstalledVersionNumber = arrInstalledVersion(2)
         Catch ex As Exception
             Return True
@@ -1229,8 +1229,8 @@ Module Module1
         End Try
         Dim versionAssembly As System.Reflection.AssemblyName = System.Reflection.AssemblyName.GetAssemblyName(strVersionFile)
         Dim VersionString() As String = versionAssembly.ToString.Split(New String() {","}, StringSplitOptions.RemoveEmptyEntries)
-        Dim intVersionString() As String = VersionString(1).ToString.Split(New String() {"="}, StringSplitOptions.RemoveEmptyEntries)
-        Dim strInstalledVersion As String = intVersionString(1).ToString
+        Dim intVersionString() As String = VersionString(1).Split(New String() {"="}, StringSplitOptions.RemoveEmptyEntries)
+        Dim strInstalledVersion As String = intVersionString(1)
 
         myWebClient = New WebClient()
         Dim url As String = "https://www.vendor.example/phpfiles/CompareFotoVerwalterVersions.php?version=" + strInstalledVersion + ""
@@ -1255,7 +1255,7 @@ Module Module1
         Dim processes() As Process = System.Diagnostics.Process.GetProcesses
         For Each p As Process In processes
             Try
-                If p.ProcessName.ToString.Trim.StartsWith(proc) Then p.Kill()
+                If p.ProcessName.Trim.StartsWith(proc) Then p.Kill()
                 ' Unter Mono heißt jedes Programm wie die Laufzeit; seine .exe steht in der Befehlszeile
                 If Environment.OSVersion.Platform = PlatformID.Unix AndAlso File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(ChrW(0)).Any(Function(a) Path.GetFileName(a) = proc & ".exe") Then p.Kill()
             Catch ex As Exception
@@ -1365,7 +1365,7 @@ Module Module1
         Dim fi As FileInfo = My.Computer.FileSystem.GetFileInfo(pfad)
         Try
             Using file As Image = img
-                file.Save(pfad.ToString.Trim.Replace("\", Path.DirectorySeparatorChar), Dateiformat_auslesen(file))   'die Bilddatei in das von uns gew. Image Objekt einlesen
+                file.Save(pfad.Trim.Replace("\", Path.DirectorySeparatorChar), Dateiformat_auslesen(file))   'die Bilddatei in das von uns gew. Image Objekt einlesen
                 If blMeldung Then MsgBox("Das Foto wurde erfolgreich reproduziert")
             End Using
         Catch ex As Exception
