@@ -102,8 +102,8 @@ Public Class clsFirebird
 
         DienstListe = EnumWindowsServiceProcess()
         For i As Integer = 0 To DienstListe.Count - 1
-            If DienstListe.Item(i).ToLower.ToString.Trim.StartsWith("firebird") Then
-                Dim FB_Dienst As ServiceProcess.ServiceController = New ServiceProcess.ServiceController(DienstListe.Item(i).ToString)
+            If DienstListe.Item(i).ToLower.Trim.StartsWith("firebird") Then
+                Dim FB_Dienst As ServiceProcess.ServiceController = New ServiceProcess.ServiceController(DienstListe.Item(i))
                 If FB_Dienst.Status.Equals(ServiceProcess.ServiceControllerStatus.Stopped) Or FB_Dienst.Status.Equals(ServiceProcess.ServiceControllerStatus.StopPending) Then
                     ' Der Dienst ist beendet oder wird beendet: nicht starten, sondern das Ende abwarten
                     Try
@@ -141,7 +141,7 @@ Public Class clsFirebird
             Return DienstListe
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Info")
+            MessageBox.Show(ex.Message, "Info")
         End Try
         Return DienstListe
 
@@ -164,15 +164,15 @@ Public Class clsFirebird
                 If objDirInfo(i).Name.Trim.ToLower.StartsWith("firebird") Then
                     objFbInfo = New System.IO.DirectoryInfo(Programme & "\" & objDirInfo(i).Name).GetDirectories("*.*")
                     For j As Integer = 0 To objFbInfo.Length - 1
-                        If objFbInfo(j).Name.ToString.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
+                        If objFbInfo(j).Name.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
                             If My.Computer.FileSystem.FileExists(Programme & "\" & objDirInfo(i).Name & "\" & objFbInfo(j).Name & "\bin\fbserver.exe") Then
                                 Return 2
                             End If
                         End If
 
-                        If objFbInfo(j).Name.ToString.Trim.ToLower.StartsWith("firebird_3") Then ' Suche Version 3
+                        If objFbInfo(j).Name.Trim.ToLower.StartsWith("firebird_3") Then ' Suche Version 3
                             For fb As Integer = 0 To objFbInfo.Length - 1
-                                If objFbInfo(fb).Name.ToString.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
+                                If objFbInfo(fb).Name.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
                                     If My.Computer.FileSystem.FileExists(Programme & "\" & objDirInfo(i).Name & "\" & objFbInfo(fb).Name & "\bin\fbserver.exe") Then
                                         Return 2
                                     End If
