@@ -38,7 +38,6 @@ Module Module1
 
     Public Function GetPropertyInteger(ByVal pImage As Image, ByVal pId As Integer) As Integer
         Dim index As Integer
-        Dim strResult As StringBuilder = New StringBuilder
 
         'Get index of the PropertyItem
         index = Array.IndexOf(pImage.PropertyIdList, pId)
@@ -384,7 +383,6 @@ Module Module1
     Public Sub Combobox_Items_laden(feldname As String, cbx As ComboBox)
 
         'Combobox mit Items aus einem Datenbankfeld laden
-        Dim cbxName As ComboBox = cbx
         Dim DataTbl As New DataTable
 
         ' Datenadapter initialisieren
@@ -395,7 +393,7 @@ Module Module1
         End Try
 
         ' Combobox füllen
-        With cbxName
+        With cbx
             .Items.Clear()
             .BeginUpdate()
             For i As Integer = 0 To DataTbl.Rows.Count - 1
@@ -1119,7 +1117,6 @@ Module Module1
 
         Dim arrFtp() As String 'Array mit Loginname und Passwort auf dem Webserver
         Dim strFoldername = "/resources/FotoVerwalterUpdate/" 'Folder auf dem Webserver
-        Dim strFtpFileName = "" 'Filename im Loop Array durch das Downloadverzeichnis
 
         'Prüfen, ob die aktuell installierte Version die neuste ist
         If Ist_die_installierte_Version_die_neuste_Version() Then
