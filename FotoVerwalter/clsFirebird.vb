@@ -203,8 +203,7 @@ Public Class clsFirebird
 
             Application.DoEvents()
 
-            Dim bikiv As Boolean = Environment.Is64BitOperatingSystem
-            If bikiv = False Then
+            If Environment.Is64BitOperatingSystem = False Then
                 If My.Computer.FileSystem.FileExists(strStartPath & strFirebird32AktuellerInst_Name) = False Then
                     If blNetzwerkverbindung = True Then
                         Installer_downloaden(32)
@@ -397,14 +396,12 @@ fertig:
     Private Function php_get_ftp(ByVal table As String)
 
         Dim url As String
-        Dim va As String
         Dim wreseau As New System.Net.WebClient
 
         url = "https://downloads.example/phpfiles/switch.php?ind=11&table=" & table
 
         Try
-            va = wreseau.DownloadString(url)
-            Return va
+            Return wreseau.DownloadString(url)
         Catch ex As Exception
             Return String.Empty
         End Try
