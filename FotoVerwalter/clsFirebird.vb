@@ -344,19 +344,19 @@ fertig:
         Dim FirebirdFile32_SP As String = strStartPath & FirebirdFile32_Name
         Dim FirebirdFile64_Name As String = strFirebird64AktuellerInst_Name
         Dim FirebirdFile64_SP As String = strStartPath & FirebirdFile64_Name
-        Dim Start As String = ""
-        Dim separatingStrings() As String = Nothing
+        Dim strFtp As String = ""
+        Dim arrFtp() As String = Nothing
 
         ' Ftp Einstellungen abrufen
         Try
-            Start = php_get_ftp("ftp_cynetor")
+            strFtp = php_get_ftp("ftp_cynetor")
         Catch ex As Exception
         End Try
 
         Try
-            separatingStrings = Start.Split(New String() {"|"}, StringSplitOptions.RemoveEmptyEntries)
-            strFtpUser = separatingStrings(0).Trim
-            strFtpPassword = separatingStrings(1).Trim
+            arrFtp = strFtp.Split(New String() {"|"}, StringSplitOptions.RemoveEmptyEntries)
+            strFtpUser = arrFtp(0).Trim
+            strFtpPassword = arrFtp(1).Trim
         Catch ex As Exception
             Return False
         End Try
@@ -396,12 +396,12 @@ fertig:
     Private Function php_get_ftp(ByVal table As String)
 
         Dim url As String
-        Dim wreseau As New System.Net.WebClient
+        Dim myWebClient As New System.Net.WebClient
 
         url = "https://downloads.example/phpfiles/switch.php?ind=11&table=" & table
 
         Try
-            Return wreseau.DownloadString(url)
+            Return myWebClient.DownloadString(url)
         Catch ex As Exception
             Return String.Empty
         End Try
