@@ -1226,8 +1226,8 @@ Module Module1
         End Try
         Dim versionAssembly As System.Reflection.AssemblyName = System.Reflection.AssemblyName.GetAssemblyName(strVersionFile)
         Dim VersionString() As String = versionAssembly.ToString.Split(New String() {","}, StringSplitOptions.RemoveEmptyEntries)
-        Dim intVersionString() As String = VersionString(1).Split(New String() {"="}, StringSplitOptions.RemoveEmptyEntries)
-        Dim strInstalledVersion As String = intVersionString(1)
+        Dim arrVersion() As String = VersionString(1).Split(New String() {"="}, StringSplitOptions.RemoveEmptyEntries)
+        Dim strInstalledVersion As String = arrVersion(1)
 
         myWebClient = New WebClient()
         Dim url As String = "https://www.vendor.example/phpfiles/CompareFotoVerwalterVersions.php?version=" + strInstalledVersion + ""
