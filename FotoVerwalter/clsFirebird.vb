@@ -102,8 +102,8 @@ Public Class clsFirebird
 
         DienstListe = EnumWindowsServiceProcess()
         For i As Integer = 0 To DienstListe.Count - 1
-            If DienstListe.Item(i).ToLower.ToString.Trim.StartsWith("firebird") Then
-                Dim FB_Dienst As ServiceProcess.ServiceController = New ServiceProcess.ServiceController(DienstListe.Item(i).ToString)
+            If DienstListe.Item(i).ToLower.Trim.StartsWith("firebird") Then
+                Dim FB_Dienst As ServiceProcess.ServiceController = New ServiceProcess.ServiceController(DienstListe.Item(i))
                 If FB_Dienst.Status.Equals(ServiceProcess.ServiceControllerStatus.Stopped) Or FB_Dienst.Status.Equals(ServiceProcess.ServiceControllerStatus.StopPending) Then
                     ' Der Dienst ist beendet oder wird beendet: nicht starten, sondern das Ende abwarten
                     Try
@@ -141,7 +141,7 @@ Public Class clsFirebird
             Return DienstListe
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Info")
+            MessageBox.Show(ex.Message, "Info")
         End Try
         Return DienstListe
 
@@ -164,15 +164,15 @@ Public Class clsFirebird
                 If objDirInfo(i).Name.Trim.ToLower.StartsWith("firebird") Then
                     objFbInfo = New System.IO.DirectoryInfo(Programme & "\" & objDirInfo(i).Name).GetDirectories("*.*")
                     For j As Integer = 0 To objFbInfo.Length - 1
-                        If objFbInfo(j).Name.ToString.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
+                        If objFbInfo(j).Name.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
                             If My.Computer.FileSystem.FileExists(Programme & "\" & objDirInfo(i).Name & "\" & objFbInfo(j).Name & "\bin\fbserver.exe") Then
                                 Return 2
                             End If
                         End If
 
-                        If objFbInfo(j).Name.ToString.Trim.ToLower.StartsWith("firebird_3") Then ' Suche Version 3
+                        If objFbInfo(j).Name.Trim.ToLower.StartsWith("firebird_3") Then ' Suche Version 3
                             For fb As Integer = 0 To objFbInfo.Length - 1
-                                If objFbInfo(fb).Name.ToString.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
+                                If objFbInfo(fb).Name.Trim.ToLower.StartsWith("firebird_2") Then ' Suche Version 2
                                     If My.Computer.FileSystem.FileExists(Programme & "\" & objDirInfo(i).Name & "\" & objFbInfo(fb).Name & "\bin\fbserver.exe") Then
                                         Return 2
                                     End If
@@ -203,8 +203,7 @@ Public Class clsFirebird
 
             Application.DoEvents()
 
-            Dim bikiv As Boolean = Environment.Is64BitOperatingSystem
-            If bikiv = False Then
+            If Environment.Is64BitOperatingSystem = False Then
                 If My.Computer.FileSystem.FileExists(strStartPath & strFirebird32AktuellerInst_Name) = False Then
                     If blNetzwerkverbindung = True Then
                         Installer_downloaden(32)
@@ -345,19 +344,19 @@ fertig:
         Dim FirebirdFile32_SP As String = strStartPath & FirebirdFile32_Name
         Dim FirebirdFile64_Name As String = strFirebird64AktuellerInst_Name
         Dim FirebirdFile64_SP As String = strStartPath & FirebirdFile64_Name
-        Dim Start As String = ""
-        Dim separatingStrings() As String = Nothing
+        Dim strFtp As String = ""
+        Dim arrFtp() As String = Nothing
 
         ' Ftp Einstellungen abrufen
         Try
-            Start = php_get_ftp("ftp_cynetor")
+            strFtp = php_get_ftp("ftp_cynetor")
         Catch ex As Exception
         End Try
 
         Try
-            separatingStrings = Start.Split(New String() {"|"}, StringSplitOptions.RemoveEmptyEntries)
-            strFtpUser = separatingStrings(0).Trim
-            strFtpPassword = separatingStrings(1).Trim
+            arrFtp = strFtp.Split(New String() {"|"}, StringSplitOptions.RemoveEmptyEntries)
+            strFtpUser = arrFtp(0).Trim
+            strFtpPassword = arrFtp(1).Trim
         Catch ex As Exception
             Return False
         End Try
@@ -397,14 +396,12 @@ fertig:
     Private Function php_get_ftp(ByVal table As String)
 
         Dim url As String
-        Dim va As String
-        Dim wreseau As New System.Net.WebClient
+        Dim myWebClient As New System.Net.WebClient
 
         url = "https://downloads.example/phpfiles/switch.php?ind=11&table=" & table
 
         Try
-            va = wreseau.DownloadString(url)
-            Return va
+            Return myWebClient.DownloadString(url)
         Catch ex As Exception
             Return String.Empty
         End Try
