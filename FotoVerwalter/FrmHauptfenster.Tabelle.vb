@@ -18,7 +18,6 @@ Partial Public Class FrmHauptfenster
 
             If TypeOf mnuItem Is ToolStripButton Then
 
-                Dim b = CType(mnuItem, ToolStripButton)
                 ' Handlers run in the order added, so Dropdown_MouseEnter runs before the colour
                 ' change.
                 AddHandler CType(mnuItem, ToolStripButton).MouseEnter, AddressOf Dropdown_MouseEnter
@@ -29,7 +28,6 @@ Partial Public Class FrmHauptfenster
 
             If TypeOf mnuItem Is ToolStripDropDownButton Then
 
-                Dim c = CType(mnuItem, ToolStripDropDownButton)
                 AddHandler CType(mnuItem, ToolStripDropDownButton).MouseEnter, AddressOf Dropdown_MouseEnter
                 AddHandler CType(mnuItem, ToolStripDropDownButton).MouseEnter, AddressOf Menuitems_MouseEnter
                 AddHandler CType(mnuItem, ToolStripDropDownButton).MouseLeave, AddressOf Menuitems_MouseLeave
@@ -45,7 +43,6 @@ Partial Public Class FrmHauptfenster
 
             If TypeOf ctrl Is RadioButton Then
 
-                Dim b = CType(ctrl, RadioButton)
                 AddHandler CType(ctrl, RadioButton).CheckedChanged, AddressOf Checked_false
 
             End If

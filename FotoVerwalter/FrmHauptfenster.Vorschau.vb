@@ -342,8 +342,7 @@ Partial Public Class FrmHauptfenster
         If img Is Nothing Then Return Nothing
 
         Dim objDrehen As New clsBilddrehen(img)
-        Dim newImg As Image = objDrehen.LaufBildGedreht(img)
-        Return newImg
+        Return objDrehen.LaufBildGedreht(img)
     End Function
 
     Private Sub Bild_bei_Bedarf_drehen(ByVal img As Image)
