@@ -798,7 +798,7 @@ Partial Public Class FrmHauptfenster
                 Dim objBildDrehen = New clsBilddrehen(blnb)
                 imgOriginalbild = blnb
 
-                Dim imgLoadingPicture = CType(objBildDrehen, clsBilddrehen).BildGedreht()
+                Dim imgLoadingPicture = objBildDrehen.BildGedreht()
 
                 With pbxNeu
 
@@ -839,7 +839,7 @@ Partial Public Class FrmHauptfenster
                     Dim objBildDrehen = New clsBilddrehen(blnb)
                     imgOriginalbild = blnb
 
-                    Dim imgLoadingPicture = CType(objBildDrehen, clsBilddrehen).BildGedreht()
+                    Dim imgLoadingPicture = objBildDrehen.BildGedreht()
 
                     With Pbx0
 
@@ -847,7 +847,7 @@ Partial Public Class FrmHauptfenster
                         .BackgroundImageLayout = ImageLayout.Stretch
                         ' The height keeps the image's aspect ratio at the box width. For example,
                         ' a box 300 wide and a 1200×900 image give a height of 225.
-                        .Size = New Size(Pbx0.Width, CInt((CInt(Pbx0.Width) / imgLoadingPicture.Width * imgLoadingPicture.Height)))
+                        .Size = New Size(Pbx0.Width, CInt(Pbx0.Width / imgLoadingPicture.Width * imgLoadingPicture.Height))
                         .Show()
                         .Refresh()
 
