@@ -43,7 +43,7 @@ Partial Public Class FrmHauptfenster
             For i = 0 To lstKonvertierteFotosLöschen.Count - 1
                 Try
                     My.Computer.FileSystem.DeleteFile(
-                        lstKonvertierteFotosLöschen(i).ToString)
+                        lstKonvertierteFotosLöschen(i))
                 Catch ex As Exception
                 End Try
             Next

@@ -69,7 +69,7 @@ Partial Public Class FrmHauptfenster
 
                         Case RdbtnAufnahmetag.Checked
 
-                            Dim StartDatum = DtpAufnahmetag.Text.ToString.Trim
+                            Dim StartDatum = DtpAufnahmetag.Text.Trim
                             ' The end bound is the following day, so "> day AND < next day" keeps
                             ' the rows of the chosen day. The strict ">" compares against the
                             ' picker text as a string bound.
@@ -80,7 +80,7 @@ Partial Public Class FrmHauptfenster
 
                         Case RdbtnSpeichertag.Checked
 
-                            Dim StartDatum = DtpSpeichertag.Text.ToString.Trim
+                            Dim StartDatum = DtpSpeichertag.Text.Trim
                             ' Here too the end bound is one day after the chosen save day.
                             Dim EndDatum = Format(CDate(DtpSpeichertag.Text).AddDays(+1).ToString.Trim, "short date")
 

@@ -211,7 +211,7 @@ Partial Public Class FrmHauptfenster
         Dim myversioninfoStart As FileVersionInfo = FileVersionInfo.GetVersionInfo(strStartPath & "\FotoVerwalter Startform.exe")
 
         'What is my version?
-        Dim strVersion As String = myversioninfoStart.FileVersion.ToString
+        Dim strVersion As String = myversioninfoStart.FileVersion
 
         'Vergleich mit der letzten möglichen Version
         If strVersion.Trim.Equals(My.Settings.StartformVersion) = False Then
@@ -253,7 +253,7 @@ Partial Public Class FrmHauptfenster
 
         Dim sftpStart As New Sftp(strStartPath, "files.example", strFtpUser, strFtpPassword, 22)
         Try
-            sftpStart.DownloadFile(strFtpPath & strFile.ToString, strDownloadverzeichnis & strFile.ToString)
+            sftpStart.DownloadFile(strFtpPath & strFile, strDownloadverzeichnis & strFile)
         Catch ex As Exception
         End Try
 
@@ -365,125 +365,125 @@ Partial Public Class FrmHauptfenster
             Dim arr() As String = cmdMeta.ToString.Trim.Split(New String() {vbCrLf}, StringSplitOptions.None)
 
             'Ausgabe
-            Dim w() As String = arr(1).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            Dim w() As String = arr(1).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             ' A line like "Make:" splits to one element, since RemoveEmptyEntries drops the empty
             ' part, so only the caption is shown. An empty line gives zero elements, w(1) throws,
             ' and the rest is skipped.
             If w.Length = 1 Then
                 LblF1.Text = "Bildgröße:"
             Else
-                LblF1.Text = "Bildgröße: " & w(1).ToString.Trim
+                LblF1.Text = "Bildgröße: " & w(1).Trim
             End If
-            w = arr(2).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(2).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblF2.Text = "Auflösung:"
             Else
-                LblF2.Text = "Auflösung: " & w(1).ToString.Trim
+                LblF2.Text = "Auflösung: " & w(1).Trim
             End If
-            w = arr(3).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(3).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblF3.Text = "Orientierung:"
             Else
-                LblF3.Text = "Orientierung: " & w(1).ToString.Trim
+                LblF3.Text = "Orientierung: " & w(1).Trim
             End If
-            w = arr(4).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(4).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblF4.Text = "Titel:"
             Else
-                LblF4.Text = "Titel: " & w(1).ToString.Trim
+                LblF4.Text = "Titel: " & w(1).Trim
             End If
-            w = arr(6).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(6).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblF5.Text = "Copyright:"
             Else
-                LblF5.Text = "Copyright: " & w(1).ToString.Trim
+                LblF5.Text = "Copyright: " & w(1).Trim
             End If
-            w = arr(5).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(5).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblF6.Text = "Beschreibung:"
             Else
-                LblF6.Text = "Beschreibung: " & w(1).ToString.Trim
+                LblF6.Text = "Beschreibung: " & w(1).Trim
             End If
-            w = arr(9).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(9).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAus1.Text = "Hersteller:"
             Else
-                LblAus1.Text = "Hersteller: " & w(1).ToString.Trim
+                LblAus1.Text = "Hersteller: " & w(1).Trim
             End If
-            w = arr(10).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(10).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAus2.Text = "Gerät:"
             Else
-                LblAus2.Text = "Gerät: " & w(1).ToString.Trim
+                LblAus2.Text = "Gerät: " & w(1).Trim
             End If
-            w = arr(11).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(11).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAus3.Text = "Software:"
             Else
-                LblAus3.Text = "Software: " & w(1).ToString.Trim
+                LblAus3.Text = "Software: " & w(1).Trim
             End If
-            w = arr(14).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(14).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             ' The date lines drop their prefix instead of splitting at ':', because a split would
             ' keep only the text between the first two colons and cut a time such as 12:30:00
             ' after the hour.
-            LblDT1.Text = "Letzte Änderung: " & arr(14).ToString.Trim.Replace("General:", "").Trim
-            w = arr(15).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
-            LblDT2.Text = "Original: " & arr(15).ToString.Trim.Replace("Original:", "").Trim
-            w = arr(16).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
-            LblDT3.Text = "Digitalisiert: " & arr(16).ToString.Trim.Replace("Digitized:", "").Trim
-            w = arr(19).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            LblDT1.Text = "Letzte Änderung: " & arr(14).Trim.Replace("General:", "").Trim
+            w = arr(15).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            LblDT2.Text = "Original: " & arr(15).Trim.Replace("Original:", "").Trim
+            w = arr(16).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            LblDT3.Text = "Digitalisiert: " & arr(16).Trim.Replace("Digitized:", "").Trim
+            w = arr(19).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAuf1.Text = "Belichtungszeit:"
             Else
-                LblAuf1.Text = "Belichtungszeit: " & w(1).ToString.Trim
+                LblAuf1.Text = "Belichtungszeit: " & w(1).Trim
             End If
-            w = arr(20).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(20).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAuf2.Text = "Belichtungsprogramm:"
             Else
-                LblAuf2.Text = "Belichtungsprogramm: " & w(1).ToString.Trim
+                LblAuf2.Text = "Belichtungsprogramm: " & w(1).Trim
             End If
-            w = arr(21).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(21).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAuf3.Text = "Belichtungsmodus:"
             Else
-                LblAuf3.Text = "Belichtungsmodus: " & w(1).ToString.Trim
+                LblAuf3.Text = "Belichtungsmodus: " & w(1).Trim
             End If
-            w = arr(22).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(22).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAuf4.Text = "Blende:"
             Else
-                LblAuf4.Text = "Blende: " & w(1).ToString.Trim
+                LblAuf4.Text = "Blende: " & w(1).Trim
             End If
-            w = arr(23).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(23).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAuf5.Text = "ISO Empfindlichkeit:"
             Else
-                LblAuf5.Text = "ISO Empfindlichkeit: " & w(1).ToString.Trim
+                LblAuf5.Text = "ISO Empfindlichkeit: " & w(1).Trim
             End If
-            w = arr(24).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(24).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAuf6.Text = "Subjektabstand:"
             Else
-                LblAuf6.Text = "Subjektabstand: " & w(1).ToString.Trim
+                LblAuf6.Text = "Subjektabstand: " & w(1).Trim
             End If
-            w = arr(25).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(25).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAuf7.Text = "Brennweite:"
             Else
-                LblAuf7.Text = "Brennweite: " & w(1).ToString.Trim
+                LblAuf7.Text = "Brennweite: " & w(1).Trim
             End If
-            w = arr(26).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(26).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAuf8.Text = "Blitz:"
             Else
-                LblAuf8.Text = "Blitz: " & w(1).ToString.Trim
+                LblAuf8.Text = "Blitz: " & w(1).Trim
             End If
-            w = arr(27).ToString.Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
+            w = arr(27).Split(New String() {":"}, StringSplitOptions.RemoveEmptyEntries)
             If w.Length = 1 Then
                 LblAuf9.Text = "Lichtquelle:"
             Else
-                LblAuf9.Text = "Lichtquelle: " & w(1).ToString.Trim
+                LblAuf9.Text = "Lichtquelle: " & w(1).Trim
             End If
         Catch ex As Exception
         End Try
