@@ -794,9 +794,9 @@ Partial Public Class FrmHauptfenster
 
                 'Das Bild ggf. drehen, und zwar pro Schritt um 90°!
 
-                Dim blnb As Bitmap = imgOriginalbild
-                Dim objBildDrehen = New clsBilddrehen(blnb)
-                imgOriginalbild = blnb
+                Dim bmpOriginal As Bitmap = imgOriginalbild
+                Dim objBildDrehen = New clsBilddrehen(bmpOriginal)
+                imgOriginalbild = bmpOriginal
 
                 Dim imgLoadingPicture = objBildDrehen.BildGedreht()
 
@@ -835,9 +835,9 @@ Partial Public Class FrmHauptfenster
 
                     'Das Bild ggf. drehen, und zwar pro Schritt um 90°!
 
-                    Dim blnb As Bitmap = imgOriginalbild
-                    Dim objBildDrehen = New clsBilddrehen(blnb)
-                    imgOriginalbild = blnb
+                    Dim bmpOriginal As Bitmap = imgOriginalbild
+                    Dim objBildDrehen = New clsBilddrehen(bmpOriginal)
+                    imgOriginalbild = bmpOriginal
 
                     Dim imgLoadingPicture = objBildDrehen.BildGedreht()
 

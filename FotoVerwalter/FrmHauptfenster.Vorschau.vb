@@ -201,8 +201,8 @@ Partial Public Class FrmHauptfenster
 
         If blNeustartDB Then
             Dim strMeldung As String = "Das Programm wird gleich wegen einer Datenbank-Aktualisierung neu gestartet"
-            Dim F As New frmMessage(strMeldung, 5)
-            F.ShowDialog()
+            Dim frmMeldung As New frmMessage(strMeldung, 5)
+            frmMeldung.ShowDialog()
             Application.Restart()
         End If
 
