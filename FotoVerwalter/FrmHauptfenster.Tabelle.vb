@@ -18,7 +18,6 @@ Partial Public Class FrmHauptfenster
 
             If TypeOf mnuItem Is ToolStripButton Then
 
-                Dim b = CType(mnuItem, ToolStripButton)
                 ' Handlers run in the order added, so Dropdown_MouseEnter runs before the colour
                 ' change.
                 AddHandler CType(mnuItem, ToolStripButton).MouseEnter, AddressOf Dropdown_MouseEnter
@@ -29,7 +28,6 @@ Partial Public Class FrmHauptfenster
 
             If TypeOf mnuItem Is ToolStripDropDownButton Then
 
-                Dim c = CType(mnuItem, ToolStripDropDownButton)
                 AddHandler CType(mnuItem, ToolStripDropDownButton).MouseEnter, AddressOf Dropdown_MouseEnter
                 AddHandler CType(mnuItem, ToolStripDropDownButton).MouseEnter, AddressOf Menuitems_MouseEnter
                 AddHandler CType(mnuItem, ToolStripDropDownButton).MouseLeave, AddressOf Menuitems_MouseLeave
@@ -45,7 +43,6 @@ Partial Public Class FrmHauptfenster
 
             If TypeOf ctrl Is RadioButton Then
 
-                Dim b = CType(ctrl, RadioButton)
                 AddHandler CType(ctrl, RadioButton).CheckedChanged, AddressOf Checked_false
 
             End If
@@ -72,7 +69,7 @@ Partial Public Class FrmHauptfenster
 
                         Case RdbtnAufnahmetag.Checked
 
-                            Dim StartDatum = DtpAufnahmetag.Text.ToString.Trim
+                            Dim StartDatum = DtpAufnahmetag.Text.Trim
                             ' The end bound is the following day, so "> day AND < next day" keeps
                             ' the rows of the chosen day. The strict ">" compares against the
                             ' picker text as a string bound.
@@ -83,7 +80,7 @@ Partial Public Class FrmHauptfenster
 
                         Case RdbtnSpeichertag.Checked
 
-                            Dim StartDatum = DtpSpeichertag.Text.ToString.Trim
+                            Dim StartDatum = DtpSpeichertag.Text.Trim
                             ' Here too the end bound is one day after the chosen save day.
                             Dim EndDatum = Format(CDate(DtpSpeichertag.Text).AddDays(+1).ToString.Trim, "short date")
 
@@ -797,11 +794,11 @@ Partial Public Class FrmHauptfenster
 
                 'Das Bild ggf. drehen, und zwar pro Schritt um 90°!
 
-                Dim blnb As Bitmap = imgOriginalbild
-                Dim objBildDrehen = New clsBilddrehen(blnb)
-                imgOriginalbild = blnb
+                Dim bmpOriginal As Bitmap = imgOriginalbild
+                Dim objBildDrehen = New clsBilddrehen(bmpOriginal)
+                imgOriginalbild = bmpOriginal
 
-                Dim imgLoadingPicture = CType(objBildDrehen, clsBilddrehen).BildGedreht()
+                Dim imgLoadingPicture = objBildDrehen.BildGedreht()
 
                 With pbxNeu
 
@@ -838,11 +835,11 @@ Partial Public Class FrmHauptfenster
 
                     'Das Bild ggf. drehen, und zwar pro Schritt um 90°!
 
-                    Dim blnb As Bitmap = imgOriginalbild
-                    Dim objBildDrehen = New clsBilddrehen(blnb)
-                    imgOriginalbild = blnb
+                    Dim bmpOriginal As Bitmap = imgOriginalbild
+                    Dim objBildDrehen = New clsBilddrehen(bmpOriginal)
+                    imgOriginalbild = bmpOriginal
 
-                    Dim imgLoadingPicture = CType(objBildDrehen, clsBilddrehen).BildGedreht()
+                    Dim imgLoadingPicture = objBildDrehen.BildGedreht()
 
                     With Pbx0
 
@@ -850,7 +847,7 @@ Partial Public Class FrmHauptfenster
                         .BackgroundImageLayout = ImageLayout.Stretch
                         ' The height keeps the image's aspect ratio at the box width. For example,
                         ' a box 300 wide and a 1200×900 image give a height of 225.
-                        .Size = New Size(Pbx0.Width, CInt((CInt(Pbx0.Width) / imgLoadingPicture.Width * imgLoadingPicture.Height)))
+                        .Size = New Size(Pbx0.Width, CInt(Pbx0.Width / imgLoadingPicture.Width * imgLoadingPicture.Height))
                         .Show()
                         .Refresh()
 
