@@ -23,9 +23,9 @@ Partial Public Class FrmHauptfenster
         Dgv.ClearSelection()
 
         Try
-            Dim strMSG As String = oval.Name.ToString
+            Dim strMSG As String = oval.Name
             Select Case strMSG
-                Case OvalShapeHoch.Name.ToString
+                Case OvalShapeHoch.Name
                     ' item oberes Ende?
                     If rowindex = 0 Then
                         OvalShapeHoch.Hide()
@@ -42,7 +42,7 @@ Partial Public Class FrmHauptfenster
                         Exit Try
                     End Try
 
-                Case OvalShapeRunter.Name.ToString
+                Case OvalShapeRunter.Name
                     ' item unteres Ende?
                     If rowindex = Dgv.Rows.Count - 1 Then
                         OvalShapeHoch.Show()
@@ -204,7 +204,7 @@ Partial Public Class FrmHauptfenster
             Select Case sender.name.ToString
                 Case "DtpAufnahmetag"
                     If Not RdbtnAufnahmetag.Checked Then Exit Sub
-                    Dim von As String = DtpAufnahmetag.Text.ToString.Trim
+                    Dim von As String = DtpAufnahmetag.Text.Trim
                     Dim bis As String = Format(CDate(DtpAufnahmetag.Text).AddDays(1).ToString.Trim, "short date")
                     ' Half-open range from the chosen day to the next, so a row with any time on
                     ' that day matches. For day D the filter reads AUFN_DATUM >= 'D' AND
@@ -213,7 +213,7 @@ Partial Public Class FrmHauptfenster
 
                 Case "DtpSpeichertag"
                     If Not RdbtnSpeichertag.Checked Then Exit Sub
-                    Dim von As String = DtpSpeichertag.Text.ToString.Trim
+                    Dim von As String = DtpSpeichertag.Text.Trim
                     Dim bis As String = Format(CDate(DtpSpeichertag.Text).AddDays(1).ToString.Trim, "short date")
                     strFilter = Dgv.Columns("SPEICHER_DATUM").Name & " >= " & "'" & von & "' " & "AND " & Dgv.Columns("SPEICHER_DATUM").Name & " < " & "'" & bis & "'"
 
@@ -293,7 +293,7 @@ Partial Public Class FrmHauptfenster
             If lstKonvertierteFotosLöschen.Count > 0 Then
                 For i As Integer = 0 To lstKonvertierteFotosLöschen.Count - 1
                     Try
-                        My.Computer.FileSystem.DeleteFile(lstKonvertierteFotosLöschen.Item(i).ToString)
+                        My.Computer.FileSystem.DeleteFile(lstKonvertierteFotosLöschen.Item(i))
                     Catch ex As Exception
 
                     End Try
@@ -352,7 +352,7 @@ Partial Public Class FrmHauptfenster
             If lstKonvertierteFotosLöschen.Count > 0 Then
                 For i As Integer = 0 To lstKonvertierteFotosLöschen.Count - 1
                     Try
-                        My.Computer.FileSystem.DeleteFile(lstKonvertierteFotosLöschen.Item(i).ToString)
+                        My.Computer.FileSystem.DeleteFile(lstKonvertierteFotosLöschen.Item(i))
                     Catch ex As Exception
 
                     End Try
@@ -404,7 +404,7 @@ Partial Public Class FrmHauptfenster
         End If
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
+            strLetzterBrowserPfad = myDialog.SelectedPath & "\"
             ' A copy: Foto_Reproduzieren disposes the image it gets, and imgOriginalbild is still
             ' shown and exported again.
             Using bmpImage As Image = imgOriginalbild?.Clone
@@ -412,7 +412,7 @@ Partial Public Class FrmHauptfenster
                 Dim originalGröße As Boolean = True
                 ' File name is FOTO_NAME of the current row plus the extension found for the
                 ' original image.
-                Dim strDateiname As String = myDialog.SelectedPath.ToString & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
+                Dim strDateiname As String = myDialog.SelectedPath & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
                 Foto_Reproduzieren(strDateiname, bmpImage, originalGröße)
                 ' Set after Foto_Reproduzieren and before Foto_konvertieren, which picks the
                 ' target format from this value.
@@ -420,7 +420,7 @@ Partial Public Class FrmHauptfenster
 
                 ' If the written file already has the target extension it is the export itself;
                 ' otherwise it is converted and the intermediate file is deleted.
-                Select Case strDateiname.ToString.ToLower.Trim.EndsWith(".bmp")
+                Select Case strDateiname.ToLower.Trim.EndsWith(".bmp")
                     Case True
 
                     Case False
@@ -430,7 +430,7 @@ Partial Public Class FrmHauptfenster
                         Try
                             myDialog.Dispose()
 
-                            My.Computer.FileSystem.DeleteFile(strDateiname.ToString)
+                            My.Computer.FileSystem.DeleteFile(strDateiname)
 
                         Catch ex As Exception
 
@@ -465,16 +465,16 @@ Partial Public Class FrmHauptfenster
         End If
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
+            strLetzterBrowserPfad = myDialog.SelectedPath & "\"
             Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
-                Dim strDateiname As String = myDialog.SelectedPath.ToString & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
+                Dim strDateiname As String = myDialog.SelectedPath & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
                 Foto_Reproduzieren(strDateiname, bmpImage, originalGröße)
 
                 intFormat = 2
 
-                Select Case strDateiname.ToString.ToLower.Trim.EndsWith(".gif")
+                Select Case strDateiname.ToLower.Trim.EndsWith(".gif")
                     Case True
 
                     Case False
@@ -484,7 +484,7 @@ Partial Public Class FrmHauptfenster
                         Try
                             myDialog.Dispose()
 
-                            My.Computer.FileSystem.DeleteFile(strDateiname.ToString)
+                            My.Computer.FileSystem.DeleteFile(strDateiname)
 
                         Catch ex As Exception
 
@@ -510,16 +510,16 @@ Partial Public Class FrmHauptfenster
         End If
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
+            strLetzterBrowserPfad = myDialog.SelectedPath & "\"
             Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
-                Dim strDateiname As String = myDialog.SelectedPath.ToString & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
+                Dim strDateiname As String = myDialog.SelectedPath & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
                 Foto_Reproduzieren(strDateiname, bmpImage, originalGröße)
 
                 intFormat = 3
 
-                Select Case strDateiname.ToString.ToLower.Trim.EndsWith(".jpg")
+                Select Case strDateiname.ToLower.Trim.EndsWith(".jpg")
                     Case True
 
                     Case False
@@ -529,7 +529,7 @@ Partial Public Class FrmHauptfenster
                         Try
                             myDialog.Dispose()
 
-                            My.Computer.FileSystem.DeleteFile(strDateiname.ToString)
+                            My.Computer.FileSystem.DeleteFile(strDateiname)
 
                         Catch ex As Exception
 
@@ -554,16 +554,16 @@ Partial Public Class FrmHauptfenster
         End If
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
+            strLetzterBrowserPfad = myDialog.SelectedPath & "\"
             Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
 
-                Dim strDateiname As String = myDialog.SelectedPath.ToString & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
+                Dim strDateiname As String = myDialog.SelectedPath & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
                 Foto_Reproduzieren(strDateiname, bmpImage, originalGröße)
                 intFormat = 4
 
-                Select Case strDateiname.ToString.ToLower.Trim.EndsWith(".png")
+                Select Case strDateiname.ToLower.Trim.EndsWith(".png")
                     Case True
 
                     Case False
@@ -573,7 +573,7 @@ Partial Public Class FrmHauptfenster
                         Try
                             myDialog.Dispose()
 
-                            My.Computer.FileSystem.DeleteFile(strDateiname.ToString)
+                            My.Computer.FileSystem.DeleteFile(strDateiname)
 
                         Catch ex As Exception
 
@@ -598,17 +598,17 @@ Partial Public Class FrmHauptfenster
         End If
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
+            strLetzterBrowserPfad = myDialog.SelectedPath & "\"
             Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
 
-                Dim strDateiname As String = myDialog.SelectedPath.ToString & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
+                Dim strDateiname As String = myDialog.SelectedPath & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
                 Foto_Reproduzieren(strDateiname, bmpImage, originalGröße)
 
                 intFormat = 5
 
-                Select Case strDateiname.ToString.ToLower.Trim.EndsWith(".tif")
+                Select Case strDateiname.ToLower.Trim.EndsWith(".tif")
                     Case True
 
                     Case False
@@ -618,7 +618,7 @@ Partial Public Class FrmHauptfenster
                         Try
                             myDialog.Dispose()
 
-                            My.Computer.FileSystem.DeleteFile(strDateiname.ToString)
+                            My.Computer.FileSystem.DeleteFile(strDateiname)
 
                         Catch ex As Exception
 
@@ -643,18 +643,18 @@ Partial Public Class FrmHauptfenster
         End If
 
         If myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
+            strLetzterBrowserPfad = myDialog.SelectedPath & "\"
             Using bmpImage As Image = imgOriginalbild?.Clone
 
                 Dim originalGröße As Boolean = True
 
-                Dim strDateiname As String = myDialog.SelectedPath.ToString & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
+                Dim strDateiname As String = myDialog.SelectedPath & "\" & Dgv.CurrentRow.Cells("FOTO_NAME").Value.ToString & "." & Dateierweiterung_auslesen(imgOriginalbild)
 
                 Foto_Reproduzieren(strDateiname, bmpImage, originalGröße)
 
                 intFormat = 6
 
-                Select Case strDateiname.ToString.ToLower.Trim.EndsWith(".wmf")
+                Select Case strDateiname.ToLower.Trim.EndsWith(".wmf")
                     Case True
 
                     Case False
@@ -664,7 +664,7 @@ Partial Public Class FrmHauptfenster
                         Try
                             myDialog.Dispose()
 
-                            My.Computer.FileSystem.DeleteFile(strDateiname.ToString)
+                            My.Computer.FileSystem.DeleteFile(strDateiname)
 
                         Catch ex As Exception
 
@@ -681,7 +681,7 @@ Partial Public Class FrmHauptfenster
     Private Sub Foto_konvertieren(strPfad As String)
 
         Try
-            Dim strPfadDateiname As String = strPfad.ToString.ToLower.Trim
+            Dim strPfadDateiname As String = strPfad.ToLower.Trim
             ' The format comes from Int_Format, not from a parameter, so each export handler must
             ' set intFormat before calling this. Codes: 1 BMP, 2 GIF, 3 JPG, 4 PNG, 5 TIFF, 6 WMF.
             Select Case Int_Format

@@ -19,7 +19,7 @@ Partial Public Class FrmHauptfenster
         Try
             ' The lower-cased copy makes the extension check case-insensitive; ".jpeg" or ".tiff"
             ' files do not match and get re-saved.
-            Dim strPfadClean As String = strPfad.ToString.ToLower.Trim
+            Dim strPfadClean As String = strPfad.ToLower.Trim
             Select Case frmFotobuch._intFormat
                 Case 1  'bmp
                     If Not strPfadClean.EndsWith(".bmp") Then
@@ -199,7 +199,7 @@ Partial Public Class FrmHauptfenster
     Private Sub DtpAufnahmetag_ValueChanged(sender As Object, e As EventArgs) Handles DtpAufnahmetag.ValueChanged
         ' Any parse or filter error is swallowed and the previous RowFilter stays in effect.
         Try
-            Dim strInputdatum As String = DtpAufnahmetag.Text.ToString.Trim
+            Dim strInputdatum As String = DtpAufnahmetag.Text.Trim
             ' The range runs from the picked day up to the following day, excluding the latter, so
             ' rows from any time of that day match; the day D gives D <= AUFN_DATUM < D+1.
             Dim strNextdatum As String = Format(CDate(DtpAufnahmetag.Text).AddDays(1).ToString.Trim, "short date")
@@ -211,7 +211,7 @@ Partial Public Class FrmHauptfenster
 
     Private Sub DtpSpeichertag_ValueChanged(sender As Object, e As EventArgs) Handles DtpSpeichertag.ValueChanged
         Try
-            Dim strInputdatum As String = DtpSpeichertag.Text.ToString.Trim
+            Dim strInputdatum As String = DtpSpeichertag.Text.Trim
             ' Same one-day range as the capture-date filter, applied to SPEICHER_DATUM.
             Dim strNextdatum As String = Format(CDate(DtpSpeichertag.Text).AddDays(1).ToString.Trim, "short date")
             strFilter = Dgv.Columns("SPEICHER_DATUM").Name & " >= '" & strInputdatum & "' AND " & Dgv.Columns("SPEICHER_DATUM").Name & " < '" & strNextdatum & "'"
@@ -280,9 +280,9 @@ Partial Public Class FrmHauptfenster
 
         Try
             With OS
-                Dim strOS As String = .Name.ToString
+                Dim strOS As String = .Name
                 Select Case strOS
-                    Case OSLinks.Name.ToString
+                    Case OSLinks.Name
                         TmrSlideshow.Stop()
                         BtnSlideshowStart.Show()
                         BtnSlideshowStop.Hide()
@@ -297,7 +297,7 @@ Partial Public Class FrmHauptfenster
                         Catch ex As Exception
                         End Try
 
-                    Case OSRechts.Name.ToString
+                    Case OSRechts.Name
                         TmrSlideshow.Stop()
                         BtnSlideshowStart.Show()
                         BtnSlideshowStop.Hide()
@@ -308,7 +308,7 @@ Partial Public Class FrmHauptfenster
 
                         Catch ex As Exception
                         End Try
-                    Case OSDelete.Name.ToString
+                    Case OSDelete.Name
                         If MessageBox.Show("Soll das Foto wirklich gelöscht werden?", "Unwiderruflich löschen?", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
                             Exit Sub
                         End If
@@ -472,7 +472,7 @@ Partial Public Class FrmHauptfenster
             TmrSlideshow.Enabled = False
             ' The value is in seconds and Interval is in milliseconds, so 3 becomes 3000; the new
             ' value is only applied here while the timer is running.
-            TmrSlideshow.Interval = CInt(NumericUpDown1.Text.ToString.Trim) * 1000
+            TmrSlideshow.Interval = CInt(NumericUpDown1.Text.Trim) * 1000
             TmrSlideshow.Enabled = True
         End If
 
@@ -512,7 +512,7 @@ Partial Public Class FrmHauptfenster
         If Not CbxGruppe1.Text = "" Then
             ' Single quotes are doubled to stay inside the filter string literal; LIKE without *
             ' or % compares the whole text.
-            strFilter = Dgv.Columns("GRUPPE_1").Name & " LIKE '" & CbxGruppe1.Text.ToString.Trim.Replace("'", "''") & "'"
+            strFilter = Dgv.Columns("GRUPPE_1").Name & " LIKE '" & CbxGruppe1.Text.Trim.Replace("'", "''") & "'"
         Else
             strFilter = ""
         End If
@@ -520,18 +520,18 @@ Partial Public Class FrmHauptfenster
         'gruppe 2
         If Not CbxGruppe2.Text = "" Then
             If strFilter = "" Then
-                strFilter = Dgv.Columns("GRUPPE_2").Name & " LIKE '" & CbxGruppe2.Text.ToString.Trim.Replace("'", "''") & "'"
+                strFilter = Dgv.Columns("GRUPPE_2").Name & " LIKE '" & CbxGruppe2.Text.Trim.Replace("'", "''") & "'"
             Else
-                strFilter = strFilter & " AND " & Dgv.Columns("GRUPPE_2").Name & " LIKE '" & CbxGruppe2.Text.ToString.Trim.Replace("'", "''") & "'"
+                strFilter = strFilter & " AND " & Dgv.Columns("GRUPPE_2").Name & " LIKE '" & CbxGruppe2.Text.Trim.Replace("'", "''") & "'"
             End If
         End If
 
         'Eigenname
         If Not CbxName.Text = "" Then
             If strFilter = "" Then
-                strFilter = Dgv.Columns("FOTO_NAME").Name & " LIKE '" & CbxName.Text.ToString.Trim.Replace("'", "''") & "'"
+                strFilter = Dgv.Columns("FOTO_NAME").Name & " LIKE '" & CbxName.Text.Trim.Replace("'", "''") & "'"
             Else
-                strFilter = strFilter & " AND " & Dgv.Columns("FOTO_NAME").Name & " LIKE '" & CbxName.Text.ToString.Trim.Replace("'", "''") & "'"
+                strFilter = strFilter & " AND " & Dgv.Columns("FOTO_NAME").Name & " LIKE '" & CbxName.Text.Trim.Replace("'", "''") & "'"
             End If
         End If
 
@@ -540,9 +540,9 @@ Partial Public Class FrmHauptfenster
             If strFilter = "" Then
                 ' JAHR is compared as a number and left unquoted, so non-numeric text makes the
                 ' RowFilter assignment throw.
-                strFilter = Dgv.Columns("JAHR").Name & " = " & CbxJahr.Text.ToString.Trim & ""
+                strFilter = Dgv.Columns("JAHR").Name & " = " & CbxJahr.Text.Trim & ""
             Else
-                strFilter = strFilter & " AND " & Dgv.Columns("JAHR").Name & " = " & CbxJahr.Text.ToString.Trim & ""
+                strFilter = strFilter & " AND " & Dgv.Columns("JAHR").Name & " = " & CbxJahr.Text.Trim & ""
             End If
         End If
     End Sub
@@ -559,7 +559,7 @@ Partial Public Class FrmHauptfenster
 
         ' Only applies when no filter is active; name and year are cleared so the filter uses the
         ' two group columns alone.
-        If BtnFilter.Text.ToString.Trim = "Filter setzen" Then
+        If BtnFilter.Text.Trim = "Filter setzen" Then
             CbxGruppe1.Text = strGruppe1
             CbxGruppe2.Text = strGruppe2
             CbxName.Text = ""

@@ -28,7 +28,7 @@ Partial Public Class FrmHauptfenster
                 myDialog.SelectedPath = strLetzterBrowserPfad
             End If
             If Not myDialog.ShowDialog = Windows.Forms.DialogResult.OK Then Exit Sub
-            strLetzterBrowserPfad = myDialog.SelectedPath.ToString & "\"
+            strLetzterBrowserPfad = myDialog.SelectedPath & "\"
             strPfadname = strLetzterBrowserPfad
             myDialog.Dispose()
         End If

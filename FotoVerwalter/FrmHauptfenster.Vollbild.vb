@@ -140,7 +140,7 @@ Partial Public Class FrmHauptfenster
 
         ' Seconds to milliseconds, e.g. 4 gives 4000. The up-down's minimum of 1 keeps the
         ' interval above 0, which Timer.Interval rejects.
-        TmrSlideshow.Interval = CInt(NumericUpDown1.Text.ToString.Trim) * 1000
+        TmrSlideshow.Interval = CInt(NumericUpDown1.Text.Trim) * 1000
         TmrSlideshow.Enabled = True
     End Sub
 
@@ -226,7 +226,7 @@ Partial Public Class FrmHauptfenster
                 ' A date filter survives leaving the picture. Any other filter, such as a text
                 ' search, is cleared.
                 If strDatumFilter.Length > 0 Then
-                    If Not strFilter.ToString.Trim.Equals(strDatumFilter) Then : strFilter = strDatumFilter
+                    If Not strFilter.Trim.Equals(strDatumFilter) Then : strFilter = strDatumFilter
                     End If
                 Else : strFilter = ""
                 End If
@@ -345,7 +345,7 @@ Partial Public Class FrmHauptfenster
             PbxLaufbilder.Hide()
 
             ' Anhalten der Laufbilder, wenn nicht visible
-            If AnToolStripMenuItem.Text.ToString.Trim.EndsWith("aus") Then
+            If AnToolStripMenuItem.Text.Trim.EndsWith("aus") Then
                 TmrLaufbilder.[Stop]()
                 PbxLaufbilder.Hide()
             End If
@@ -362,7 +362,7 @@ Partial Public Class FrmHauptfenster
 
         Else
             ' Aktivieren der Laufbilder, wenn visible
-            If AnToolStripMenuItem.Text.ToString.Trim.EndsWith("aus") Then
+            If AnToolStripMenuItem.Text.Trim.EndsWith("aus") Then
                 TmrLaufbilder.Start()
             End If
             ExportierenTSMI.Enabled = False
@@ -560,7 +560,7 @@ Partial Public Class FrmHauptfenster
 
     Private Sub Suchen()
 
-        Dim strSuchbegriff As String = LikeWert_maskieren(TbxSuchtext.Text.ToString.Trim)
+        Dim strSuchbegriff As String = LikeWert_maskieren(TbxSuchtext.Text.Trim)
         Dim strDatumFeld As String
         ' With no field chosen (-1), no case matches, and the previous strFilter is applied again.
         Select Case CbxSuchfeld.SelectedIndex

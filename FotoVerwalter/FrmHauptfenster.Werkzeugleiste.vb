@@ -92,7 +92,7 @@ Partial Public Class FrmHauptfenster
         End If
     End Sub
     Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
-        MsgBox(Backup(strStartPath.ToString & "Resources\Datensicherung", False).ToString)
+        MsgBox(Backup(strStartPath & "Resources\Datensicherung", False))
     End Sub
 
     Private Sub InAnderemVerzeichnisToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles InAnderemVerzeichnisToolStripMenuItem1.Click
@@ -102,8 +102,8 @@ Partial Public Class FrmHauptfenster
         fb.ShowNewFolderButton = True
         fb.SelectedPath = strStartPath
         If fb.ShowDialog = DialogResult.OK Then
-            Dim Ergebnis As String = Backup(strStartPath.ToString & "Resources\Datensicherung", False).ToString
-            MsgBox(Backup(fb.SelectedPath.ToString, True).ToString)
+            Dim Ergebnis As String = Backup(strStartPath & "Resources\Datensicherung", False)
+            MsgBox(Backup(fb.SelectedPath, True))
             fb.Dispose()
         End If
 
@@ -252,10 +252,10 @@ Partial Public Class FrmHauptfenster
             If frm._abbrechen = False Then
                 ' Grid aktualisieren
                 Try
-                    Dgv.Rows(intRowindex).Cells("GRUPPE_1").Value = frm._strGruppe.ToString
-                    Dgv.Rows(intRowindex).Cells("GRUPPE_2").Value = frm._strUnterGruppe.ToString
-                    Dgv.Rows(intRowindex).Cells("FOTO_NAME").Value = frm._strBildname.ToString
-                    Dgv.Rows(intRowindex).Cells("SCHLAGWOERTER").Value = frm._strBildBeschreibung.ToString
+                    Dgv.Rows(intRowindex).Cells("GRUPPE_1").Value = frm._strGruppe
+                    Dgv.Rows(intRowindex).Cells("GRUPPE_2").Value = frm._strUnterGruppe
+                    Dgv.Rows(intRowindex).Cells("FOTO_NAME").Value = frm._strBildname
+                    Dgv.Rows(intRowindex).Cells("SCHLAGWOERTER").Value = frm._strBildBeschreibung
                 Catch ex As Exception
 
                 End Try
@@ -268,8 +268,8 @@ Partial Public Class FrmHauptfenster
             ' Datenbank aktualisieren
             Dim objBildname As Object = DBNull.Value
             Dim objBeschreibung As Object = DBNull.Value
-            If frm._strBildname.ToString.Trim.Length > 0 Then objBildname = frm._strBildname.ToString.Trim
-            If frm._strBildBeschreibung.ToString.Trim.Length > 0 Then objBeschreibung = frm._strBildBeschreibung.ToString.Trim
+            If frm._strBildname.Trim.Length > 0 Then objBildname = frm._strBildname.Trim
+            If frm._strBildBeschreibung.Trim.Length > 0 Then objBeschreibung = frm._strBildBeschreibung.Trim
 
             sql = "UPDATE FOTO SET GRUPPE_1 = @GRUPPE_1" &
                   ",GRUPPE_2 = @GRUPPE_2" &
@@ -277,8 +277,8 @@ Partial Public Class FrmHauptfenster
                   ",SCHLAGWOERTER = @SCHLAGWOERTER" &
                   " WHERE ID = @ID"
             Fbcmd = New FbCommand(sql, FbCn)
-            Fbcmd.Parameters.AddWithValue("@GRUPPE_1", frm._strGruppe.ToString)
-            Fbcmd.Parameters.AddWithValue("@GRUPPE_2", frm._strUnterGruppe.ToString)
+            Fbcmd.Parameters.AddWithValue("@GRUPPE_1", frm._strGruppe)
+            Fbcmd.Parameters.AddWithValue("@GRUPPE_2", frm._strUnterGruppe)
             Fbcmd.Parameters.AddWithValue("@FOTO_NAME", objBildname)
             Fbcmd.Parameters.AddWithValue("@SCHLAGWOERTER", objBeschreibung)
             Fbcmd.Parameters.AddWithValue("@ID", intID)
@@ -302,7 +302,7 @@ Partial Public Class FrmHauptfenster
             TbxSuchtext.Enabled = False
         Else
             TbxSuchtext.Enabled = True
-            If TbxSuchtext.Text.ToString.Trim.Length > 0 Then
+            If TbxSuchtext.Text.Trim.Length > 0 Then
                 Call Suchen()
             End If
             TbxSuchtext.Select()
