@@ -23,8 +23,7 @@ Partial Public Class FrmHauptfenster
         Dgv.ClearSelection()
 
         Try
-            Dim strMSG As String = oval.Name
-            Select Case strMSG
+            Select Case oval.Name
                 Case OvalShapeHoch.Name
                     ' item oberes Ende?
                     If rowindex = 0 Then

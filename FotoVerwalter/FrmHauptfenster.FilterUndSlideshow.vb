@@ -280,8 +280,7 @@ Partial Public Class FrmHauptfenster
 
         Try
             With OS
-                Dim strOS As String = .Name
-                Select Case strOS
+                Select Case .Name
                     Case OSLinks.Name
                         TmrSlideshow.Stop()
                         BtnSlideshowStart.Show()

@@ -271,8 +271,7 @@ Partial Public Class FrmHauptfenster
 
             End Try
             Try
-                Dim image As Image = SourceImage
-                decWidth = New Decimal(image.Height)
+                decWidth = New Decimal(SourceImage.Height)
             Catch ex As Exception
 
             End Try
@@ -303,7 +302,6 @@ Partial Public Class FrmHauptfenster
         Dim marginLeft As Double = e.MarginBounds.Left
         Dim marginRight As Double = e.MarginBounds.Right
         Dim marginTop As Double = e.MarginBounds.Top
-        Dim marginBottom As Double = e.MarginBounds.Bottom
 
         Dim img As Image
 

@@ -102,7 +102,7 @@ Partial Public Class FrmHauptfenster
         fb.ShowNewFolderButton = True
         fb.SelectedPath = strStartPath
         If fb.ShowDialog = DialogResult.OK Then
-            Dim Ergebnis As String = Backup(strStartPath & "Resources\Datensicherung", False)
+            Backup(strStartPath & "Resources\Datensicherung", False)
             MsgBox(Backup(fb.SelectedPath, True))
             fb.Dispose()
         End If
@@ -317,11 +317,10 @@ Partial Public Class FrmHauptfenster
 
         Select Case Ergebnis
             Case True
-                Dim z As Process
 
                 Try
                     MsgBox("Wichtiger Hinweis: Es reicht aus, wenn Sie das Programm 'TeamViewer' starten, ohne es zu installieren")
-                    z = Process.Start(strStartPath & strTeamviewerVersion)
+                    Process.Start(strStartPath & strTeamviewerVersion)
                 Catch ex As Exception
                     MsgBox("Die Datei [" & strTeamviewerVersion & "] konnte nicht gestartet werden." & vbNewLine & vbNewLine & ex.Message)
                 End Try
@@ -342,10 +341,9 @@ Partial Public Class FrmHauptfenster
                                          "Der Vorgang wird abgebrochen")
                                     Me.Cursor = Cursors.Default
                                 Else
-                                    Dim p As Process
 
                                     Try
-                                        p = Process.Start(strStartPath & strTeamviewerVersion)
+                                        Process.Start(strStartPath & strTeamviewerVersion)
                                     Catch ex As Exception
 
                                     End Try
