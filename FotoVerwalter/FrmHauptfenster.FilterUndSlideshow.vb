@@ -139,17 +139,17 @@ Partial Public Class FrmHauptfenster
                 Dgv.Show()
 
                 'Alle rot markierten Fotos einfärben
-                Dim intIDanzahl As Integer = 0
+                Dim intDoppelteID As Integer = 0
                 sql = "SELECT ID FROM FOTO WHERE DOPPELTE = 1"
                 Fbcmd = New FbCommand(sql, FbCn)
                 Try
                     ' ExecuteScalar returns the ID of the first matching row, not a count; with no
                     ' matching row the value stays 0 and the recolouring is skipped.
-                    intIDanzahl = Fbcmd.ExecuteScalar
+                    intDoppelteID = Fbcmd.ExecuteScalar
                 Catch ex As Exception
                 End Try
 
-                If intIDanzahl > 0 Then
+                If intDoppelteID > 0 Then
                     Zeilen_einfärben()      'alle rot markierten Fotos einfärben
                 End If
 

@@ -262,7 +262,7 @@ Partial Public Class FrmHauptfenster
     End Function
 
     Public Function PicResizeByHeight(ByVal SourceImage As Image, ByVal NewHeigth As Integer) As Image
-        Dim decScale, decHeigth, decWidth As Decimal
+        Dim decScale, decHeigth, decQuellhöhe As Decimal
 
         Try
             Try
@@ -271,15 +271,15 @@ Partial Public Class FrmHauptfenster
 
             End Try
             Try
-                decWidth = New Decimal(SourceImage.Height)
+                decQuellhöhe = New Decimal(SourceImage.Height)
             Catch ex As Exception
 
             End Try
 
-            ' Scale is target height over source height; decWidth holds the source height.
+            ' Scale is target height over source height; decQuellhöhe holds the source height.
             ' Example: 4000×3000 to height 1080 gives 0.36 and width 1440. Any failure returns
             ' Nothing.
-            decScale = Decimal.Divide(decHeigth, decWidth)
+            decScale = Decimal.Divide(decHeigth, decQuellhöhe)
 
             Dim iWidth As Integer = Decimal.Multiply(decScale, SourceImage.Width)
 
@@ -559,7 +559,7 @@ Partial Public Class FrmHauptfenster
     Private Sub Suchen()
 
         Dim strSuchbegriff As String = LikeWert_maskieren(TbxSuchtext.Text.Trim)
-        Dim strDatumFeld As String
+        Dim strFeldname As String
         ' With no field chosen (-1), no case matches, and the previous strFilter is applied again.
         Select Case CbxSuchfeld.SelectedIndex
             Case 0
@@ -568,14 +568,14 @@ Partial Public Class FrmHauptfenster
                 Dgv.Columns.Item("FOTO_NAME").Name & " LIKE '%" & strSuchbegriff & "%' OR " &
                 Dgv.Columns.Item("SCHLAGWOERTER").Name & " LIKE '%" & strSuchbegriff & "%'"
             Case 1
-                strDatumFeld = "GRUPPE_1"
-                strFilter = Dgv.Columns.Item(strDatumFeld).Name & " LIKE '%" & strSuchbegriff & "%'"
+                strFeldname = "GRUPPE_1"
+                strFilter = Dgv.Columns.Item(strFeldname).Name & " LIKE '%" & strSuchbegriff & "%'"
             Case 2
-                strDatumFeld = "GRUPPE_2"
-                strFilter = Dgv.Columns.Item(strDatumFeld).Name & " LIKE '%" & strSuchbegriff & "%'"
+                strFeldname = "GRUPPE_2"
+                strFilter = Dgv.Columns.Item(strFeldname).Name & " LIKE '%" & strSuchbegriff & "%'"
             Case 3
-                strDatumFeld = "FOTO_NAME"
-                strFilter = Dgv.Columns.Item(strDatumFeld).Name & " LIKE '%" & strSuchbegriff & "%'"
+                strFeldname = "FOTO_NAME"
+                strFilter = Dgv.Columns.Item(strFeldname).Name & " LIKE '%" & strSuchbegriff & "%'"
             Case 4
                 ' A decimal value passes this check. CInt then rounds it, so 2019.6 searches for
                 ' 2020.
@@ -583,14 +583,14 @@ Partial Public Class FrmHauptfenster
                     MsgBox("Die Jahresangabe hat ein falsches Format")
                     Exit Sub
                 Else
-                    strDatumFeld = "JAHR"
+                    strFeldname = "JAHR"
                     ' The year is compared as a quoted string. CInt strips leading zeros, so
                     ' "02019" becomes "2019".
-                    strFilter = Dgv.Columns.Item(strDatumFeld).Name & " = '" & CStr(CInt(strSuchbegriff)) & "'"
+                    strFilter = Dgv.Columns.Item(strFeldname).Name & " = '" & CStr(CInt(strSuchbegriff)) & "'"
                 End If
             Case 5
-                strDatumFeld = "SCHLAGWOERTER"
-                strFilter = Dgv.Columns.Item(strDatumFeld).Name & " LIKE '%" & strSuchbegriff & "%'"
+                strFeldname = "SCHLAGWOERTER"
+                strFilter = Dgv.Columns.Item(strFeldname).Name & " LIKE '%" & strSuchbegriff & "%'"
         End Select
         dv.RowFilter = strFilter
 
