@@ -84,7 +84,7 @@ Partial Public Class FrmHauptfenster
                 BtnDrehen = New Button
                 ' The slideshow interval in seconds, at least 1, as the timer takes no interval of 0.
                 ' The decimal built from {4, 0, 0, 0} has the value 4, so the default is 4 seconds.
-                NumericUpDown1 = New NumericUpDown With {.Font = New Font("Microsoft Sans Serif", 12, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte)), .Location = New Point(2, 2), .Name = "NumericUpDown1", .ReadOnly = False, .AutoSize = False, .Size = New Size(40, 40), .TabIndex = 3, .Minimum = 1, .Value = New Decimal(New Integer() {4, 0, 0, 0})}
+                NumericUpDown1 = New NumericUpDown With {.Font = New Font("Microsoft Sans Serif", 12, FontStyle.Bold, GraphicsUnit.Point, 0), .Location = New Point(2, 2), .Name = "NumericUpDown1", .ReadOnly = False, .AutoSize = False, .Size = New Size(40, 40), .TabIndex = 3, .Minimum = 1, .Value = New Decimal(New Integer() {4, 0, 0, 0})}
                 BtnSlideshowStart.Location = New Point(NumericUpDown1.Right + 5, 2)
                 BtnSlideshowStart.Name = "BtnSlideshowStart"
                 BtnSlideshowStart.Size = New Size(90, 25)
