@@ -84,7 +84,7 @@ Partial Public Class FrmHauptfenster
                 BtnDrehen = New Button
                 ' The slideshow interval in seconds, at least 1, as the timer takes no interval of 0.
                 ' The decimal built from {4, 0, 0, 0} has the value 4, so the default is 4 seconds.
-                NumericUpDown1 = New NumericUpDown With {.Font = New Font("Microsoft Sans Serif", 12, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte)), .Location = New Point(2, 2), .Name = "NumericUpDown1", .ReadOnly = False, .AutoSize = False, .Size = New Size(40, 40), .TabIndex = 3, .Minimum = 1, .Value = New Decimal(New Integer() {4, 0, 0, 0})}
+                NumericUpDown1 = New NumericUpDown With {.Font = New Font("Microsoft Sans Serif", 12, FontStyle.Bold, GraphicsUnit.Point, 0), .Location = New Point(2, 2), .Name = "NumericUpDown1", .ReadOnly = False, .AutoSize = False, .Size = New Size(40, 40), .TabIndex = 3, .Minimum = 1, .Value = New Decimal(New Integer() {4, 0, 0, 0})}
                 BtnSlideshowStart.Location = New Point(NumericUpDown1.Right + 5, 2)
                 BtnSlideshowStart.Name = "BtnSlideshowStart"
                 BtnSlideshowStart.Size = New Size(90, 25)
@@ -140,7 +140,7 @@ Partial Public Class FrmHauptfenster
 
         ' Seconds to milliseconds, e.g. 4 gives 4000. The up-down's minimum of 1 keeps the
         ' interval above 0, which Timer.Interval rejects.
-        TmrSlideshow.Interval = CInt(NumericUpDown1.Text.ToString.Trim) * 1000
+        TmrSlideshow.Interval = CInt(NumericUpDown1.Text.Trim) * 1000
         TmrSlideshow.Enabled = True
     End Sub
 
@@ -226,7 +226,7 @@ Partial Public Class FrmHauptfenster
                 ' A date filter survives leaving the picture. Any other filter, such as a text
                 ' search, is cleared.
                 If strDatumFilter.Length > 0 Then
-                    If Not strFilter.ToString.Trim.Equals(strDatumFilter) Then : strFilter = strDatumFilter
+                    If Not strFilter.Trim.Equals(strDatumFilter) Then : strFilter = strDatumFilter
                     End If
                 Else : strFilter = ""
                 End If
@@ -262,7 +262,7 @@ Partial Public Class FrmHauptfenster
     End Function
 
     Public Function PicResizeByHeight(ByVal SourceImage As Image, ByVal NewHeigth As Integer) As Image
-        Dim decScale, decHeigth, decWidth As Decimal
+        Dim decScale, decHeigth, decQuellhöhe As Decimal
 
         Try
             Try
@@ -271,16 +271,15 @@ Partial Public Class FrmHauptfenster
 
             End Try
             Try
-                Dim image As Image = SourceImage
-                decWidth = New Decimal(image.Height)
+                decQuellhöhe = New Decimal(SourceImage.Height)
             Catch ex As Exception
 
             End Try
 
-            ' Scale is target height over source height; decWidth holds the source height.
+            ' Scale is target height over source height; decQuellhöhe holds the source height.
             ' Example: 4000×3000 to height 1080 gives 0.36 and width 1440. Any failure returns
             ' Nothing.
-            decScale = Decimal.Divide(decHeigth, decWidth)
+            decScale = Decimal.Divide(decHeigth, decQuellhöhe)
 
             Dim iWidth As Integer = Decimal.Multiply(decScale, SourceImage.Width)
 
@@ -303,7 +302,6 @@ Partial Public Class FrmHauptfenster
         Dim marginLeft As Double = e.MarginBounds.Left
         Dim marginRight As Double = e.MarginBounds.Right
         Dim marginTop As Double = e.MarginBounds.Top
-        Dim marginBottom As Double = e.MarginBounds.Bottom
 
         Dim img As Image
 
@@ -345,7 +343,7 @@ Partial Public Class FrmHauptfenster
             PbxLaufbilder.Hide()
 
             ' Anhalten der Laufbilder, wenn nicht visible
-            If AnToolStripMenuItem.Text.ToString.Trim.EndsWith("aus") Then
+            If AnToolStripMenuItem.Text.Trim.EndsWith("aus") Then
                 TmrLaufbilder.[Stop]()
                 PbxLaufbilder.Hide()
             End If
@@ -362,7 +360,7 @@ Partial Public Class FrmHauptfenster
 
         Else
             ' Aktivieren der Laufbilder, wenn visible
-            If AnToolStripMenuItem.Text.ToString.Trim.EndsWith("aus") Then
+            If AnToolStripMenuItem.Text.Trim.EndsWith("aus") Then
                 TmrLaufbilder.Start()
             End If
             ExportierenTSMI.Enabled = False
@@ -560,8 +558,8 @@ Partial Public Class FrmHauptfenster
 
     Private Sub Suchen()
 
-        Dim strSuchbegriff As String = LikeWert_maskieren(TbxSuchtext.Text.ToString.Trim)
-        Dim strDatumFeld As String
+        Dim strSuchbegriff As String = LikeWert_maskieren(TbxSuchtext.Text.Trim)
+        Dim strFeldname As String
         ' With no field chosen (-1), no case matches, and the previous strFilter is applied again.
         Select Case CbxSuchfeld.SelectedIndex
             Case 0
@@ -570,14 +568,14 @@ Partial Public Class FrmHauptfenster
                 Dgv.Columns.Item("FOTO_NAME").Name & " LIKE '%" & strSuchbegriff & "%' OR " &
                 Dgv.Columns.Item("SCHLAGWOERTER").Name & " LIKE '%" & strSuchbegriff & "%'"
             Case 1
-                strDatumFeld = "GRUPPE_1"
-                strFilter = Dgv.Columns.Item(strDatumFeld).Name & " LIKE '%" & strSuchbegriff & "%'"
+                strFeldname = "GRUPPE_1"
+                strFilter = Dgv.Columns.Item(strFeldname).Name & " LIKE '%" & strSuchbegriff & "%'"
             Case 2
-                strDatumFeld = "GRUPPE_2"
-                strFilter = Dgv.Columns.Item(strDatumFeld).Name & " LIKE '%" & strSuchbegriff & "%'"
+                strFeldname = "GRUPPE_2"
+                strFilter = Dgv.Columns.Item(strFeldname).Name & " LIKE '%" & strSuchbegriff & "%'"
             Case 3
-                strDatumFeld = "FOTO_NAME"
-                strFilter = Dgv.Columns.Item(strDatumFeld).Name & " LIKE '%" & strSuchbegriff & "%'"
+                strFeldname = "FOTO_NAME"
+                strFilter = Dgv.Columns.Item(strFeldname).Name & " LIKE '%" & strSuchbegriff & "%'"
             Case 4
                 ' A decimal value passes this check. CInt then rounds it, so 2019.6 searches for
                 ' 2020.
@@ -585,14 +583,14 @@ Partial Public Class FrmHauptfenster
                     MsgBox("Die Jahresangabe hat ein falsches Format")
                     Exit Sub
                 Else
-                    strDatumFeld = "JAHR"
+                    strFeldname = "JAHR"
                     ' The year is compared as a quoted string. CInt strips leading zeros, so
                     ' "02019" becomes "2019".
-                    strFilter = Dgv.Columns.Item(strDatumFeld).Name & " = '" & CStr(CInt(strSuchbegriff)) & "'"
+                    strFilter = Dgv.Columns.Item(strFeldname).Name & " = '" & CStr(CInt(strSuchbegriff)) & "'"
                 End If
             Case 5
-                strDatumFeld = "SCHLAGWOERTER"
-                strFilter = Dgv.Columns.Item(strDatumFeld).Name & " LIKE '%" & strSuchbegriff & "%'"
+                strFeldname = "SCHLAGWOERTER"
+                strFilter = Dgv.Columns.Item(strFeldname).Name & " LIKE '%" & strSuchbegriff & "%'"
         End Select
         dv.RowFilter = strFilter
 
