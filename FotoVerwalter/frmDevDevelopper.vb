@@ -191,22 +191,22 @@ Public Class frmDevDevelopper
     End Sub
 
     Private Sub DgvTabellen_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DgvTabellen.CellClick
-        Dim sqlWhere As String = ""
+        Dim strSpalten As String = ""
         Try
             ' An empty cell makes Value Nothing. The exception is swallowed and the previous text
             ' in TbxSqlTabelleLaden is loaded again.
             Select Case DgvTabellen.CurrentCell.Value.ToString.Trim
                 Case "FOTO"
-                    sqlWhere = "ID,GRUPPE_1,GRUPPE_2,FOTO_NAME,JAHR,AUFN_DATUM,GERAET,KAMERA_TYP,NOTIZEN,SCHLAGWOERTER,AK_TIV,DOPPELTE,FOTOBUCH"
-                    TbxSqlTabelleLaden.Text = "SELECT " & sqlWhere & " FROM FOTO"
+                    strSpalten = "ID,GRUPPE_1,GRUPPE_2,FOTO_NAME,JAHR,AUFN_DATUM,GERAET,KAMERA_TYP,NOTIZEN,SCHLAGWOERTER,AK_TIV,DOPPELTE,FOTOBUCH"
+                    TbxSqlTabelleLaden.Text = "SELECT " & strSpalten & " FROM FOTO"
                 Case "TEMP_DUPL_EX"
-                    sqlWhere = "ID, PFAD "
-                    TbxSqlTabelleLaden.Text = "SELECT " & sqlWhere & " FROM TEMP_DUPL_EX"
+                    strSpalten = "ID, PFAD "
+                    TbxSqlTabelleLaden.Text = "SELECT " & strSpalten & " FROM TEMP_DUPL_EX"
                 ' Any table name other than FOTO and TEMP_DUPL_EX loads DUPLETTEN with the FOTO
                 ' column list.
                 Case Else
-                    sqlWhere = "ID,GRUPPE_1,GRUPPE_2,FOTO_NAME,JAHR,AUFN_DATUM,GERAET,KAMERA_TYP,NOTIZEN,SCHLAGWOERTER,AK_TIV,DOPPELTE,FOTOBUCH"
-                    TbxSqlTabelleLaden.Text = "SELECT " & sqlWhere & " FROM DUPLETTEN"
+                    strSpalten = "ID,GRUPPE_1,GRUPPE_2,FOTO_NAME,JAHR,AUFN_DATUM,GERAET,KAMERA_TYP,NOTIZEN,SCHLAGWOERTER,AK_TIV,DOPPELTE,FOTOBUCH"
+                    TbxSqlTabelleLaden.Text = "SELECT " & strSpalten & " FROM DUPLETTEN"
             End Select
         Catch ex As Exception
 
