@@ -39,8 +39,6 @@ Public Class frmDevDevelopper
 
         alle_Tabellen_laden()
 
-        Dim RandomBindingSource As New BindingSource
-        RandomBindingSource.DataSource = FB_tables_Systemrechner
         ' dv is shared by all grids and is replaced on every load.
         dv = New DataView(FB_tables_Systemrechner)
 
@@ -93,8 +91,6 @@ Public Class frmDevDevelopper
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
-        Dim RandomBindingSource As New BindingSource
-        RandomBindingSource.DataSource = dt
         dv = New DataView(dt)
 
         'zuerst den Style für die Spaltenüberschriften vorbereiten
@@ -258,8 +254,6 @@ Public Class frmDevDevelopper
         sender.enabled = False
 
 
-        Dim RandomBindingSource As New BindingSource
-        RandomBindingSource.DataSource = tblFeldnamen
         dv = New DataView(tblFeldnamen)
 
         'zuerst den Style für die Spaltenüberschriften vorbereiten
