@@ -234,12 +234,8 @@ Public Class frmDuplikatsuche
                     Call TBL_DUPLIKAT_BEREINIGUNG_erstellen()
                 End Try
 
-                Dim arrPfad As String()
                 For i = 0 To lstImport.Count - 1
-                    arrPfad = Nothing
                     Try
-                        arrPfad = lstImport(i).ToString.Split(New String() {"\"}, StringSplitOptions.RemoveEmptyEntries)
-                        Dim strTemp As String = arrPfad(arrPfad.Length - 2).ToString & "\" & arrPfad(arrPfad.Length - 1).ToString
                         ' Trim removes the vbCrLf appended when the path was collected.
                         pfad = lstImport(i).ToString.Trim
                     Catch ex As Exception
@@ -355,7 +351,6 @@ Public Class frmDuplikatsuche
         Dim lines As String() = Nothing
         Dim pfadSplit As String() = Nothing
         Dim strTemp As String = ""
-        Dim strDateiName As String = ""
         Dim img As Byte() = Nothing
         Dim Fbcmd As FbCommand = Nothing
         Try
@@ -592,10 +587,9 @@ nextDatei:
         Else
             Try
                 For Each zeile As DataRow In dtDuplikate.Rows
-                    Dim liste As String = zeile(0).ToString.Trim
                     ' DeletePermanently bypasses the recycle bin. The Try encloses the whole loop,
                     ' so the first file that throws ends it and later files stay in place.
-                    My.Computer.FileSystem.DeleteFile(liste, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
+                    My.Computer.FileSystem.DeleteFile(zeile(0).ToString.Trim, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently, FileIO.UICancelOption.DoNothing)
                 Next
             Catch ex As Exception
             End Try
