@@ -34,17 +34,17 @@ Public Class frmDuplikatsuche
         }
 
         If ordner.ShowDialog() = DialogResult.OK Then
-            strNewPath = ordner.SelectedPath.ToString
+            strNewPath = ordner.SelectedPath
 
             ' Hyphens are replaced with underscores only in the last path segment, e.g.
             ' "D:\Bilder\Urlaub-Sommer" becomes "D:\Bilder\Urlaub_Sommer". If the rename fails,
             ' strNewPath keeps the old name.
-            If strNewPath.ToString.Trim.Contains("-") = True Then
+            If strNewPath.Trim.Contains("-") = True Then
                 Try
                     Dim strTeil As String
                     strTeil = Path.GetFileName(strNewPath)
                     Dim strPart As String = strTeil.Replace("-", "_")
-                    My.Computer.FileSystem.RenameDirectory(strNewPath.ToString, strPart)
+                    My.Computer.FileSystem.RenameDirectory(strNewPath, strPart)
                     strNewPath = My.Computer.FileSystem.GetParentPath(strNewPath) & "\" & strPart
 
                 Catch ex As Exception
@@ -52,26 +52,26 @@ Public Class frmDuplikatsuche
             End If
 
 
-            Speicherort = New DirectoryInfo(strNewPath.ToString)
+            Speicherort = New DirectoryInfo(strNewPath)
             If Speicherort.GetFiles.Count > 0 Then
                 For Each Datei In Speicherort.GetFiles
                     Dim strDateiEndung As String
                     ' The extension is the text after the last dot, lowercased. A name without a
                     ' dot yields the whole name, which matches none of the cases.
-                    strDateiEndung = Datei.Name.ToString.ToLower.Substring(Datei.Name.ToString.LastIndexOf(".") + 1).Trim
+                    strDateiEndung = Datei.Name.ToLower.Substring(Datei.Name.LastIndexOf(".") + 1).Trim
                     Select Case strDateiEndung
                         ' Matching is exact, so only these spellings are collected.
                         Case "jpg", "bmp", "jpeg", "emf", "exif", "gif", "icon", "png", "tiff", "wmf"
                             ' Each entry ends in vbCrLf, so the path is only usable after Trim.
-                            lstImport.Add(strNewPath.ToString & "\" & Datei.Name & vbCrLf)
-                            lblHw.Text = strNewPath.ToString & "\" & Datei.Name
+                            lstImport.Add(strNewPath & "\" & Datei.Name & vbCrLf)
+                            lblHw.Text = strNewPath & "\" & Datei.Name
                             lblHw.Refresh()
                     End Select
                 Next
             End If
             ' Scanning reaches four folder levels below the selected one; files in deeper folders
             ' are not collected.
-            Dim directories As List(Of String) = New List(Of String)(System.IO.Directory.EnumerateDirectories(strNewPath.ToString))
+            Dim directories As List(Of String) = New List(Of String)(System.IO.Directory.EnumerateDirectories(strNewPath))
             If directories.Count > 0 Then
                 ' One Try covers the renames and all subfolder levels: the first exception ends the
                 ' run with a message, before anything is stored or deleted.
@@ -82,28 +82,28 @@ Public Class frmDuplikatsuche
                             Dim strTeil As String
                             strTeil = Path.GetFileName(DirectoryName)
                             Dim strPart As String = strTeil.Replace("-", "_")
-                            My.Computer.FileSystem.RenameDirectory(DirectoryName.ToString, strPart)
+                            My.Computer.FileSystem.RenameDirectory(DirectoryName, strPart)
                         End If
                     Next
 
                     ' Enumerated again because the renames above changed the paths, and the earlier
                     ' list would still hold the old names.
-                    directories = New List(Of String)(System.IO.Directory.EnumerateDirectories(strNewPath.ToString))
+                    directories = New List(Of String)(System.IO.Directory.EnumerateDirectories(strNewPath))
                     For Each DirectoryName In directories
-                        Speicherort = New DirectoryInfo(DirectoryName.ToString)
+                        Speicherort = New DirectoryInfo(DirectoryName)
                         If Speicherort.GetFiles.Count > 0 Then
                             For Each Datei In Speicherort.GetFiles
                                 Dim strDateiEndung As String
-                                strDateiEndung = Datei.Name.ToString.ToLower.Substring(Datei.Name.ToString.LastIndexOf(".") + 1).Trim
+                                strDateiEndung = Datei.Name.ToLower.Substring(Datei.Name.LastIndexOf(".") + 1).Trim
                                 Select Case strDateiEndung
                                     Case "jpg", "bmp", "jpeg", "emf", "exif", "gif", "icon", "png", "tiff", "wmf"
-                                        lstImport.Add(DirectoryName.ToString & "\" & Datei.Name & vbCrLf)
-                                        lblHw.Text = DirectoryName.ToString & "\" & Datei.Name
+                                        lstImport.Add(DirectoryName & "\" & Datei.Name & vbCrLf)
+                                        lblHw.Text = DirectoryName & "\" & Datei.Name
                                         lblHw.Refresh()
                                 End Select
                             Next
                         End If
-                        Dim directories_lvl_1 As List(Of String) = New List(Of String)(System.IO.Directory.EnumerateDirectories(DirectoryName.ToString))
+                        Dim directories_lvl_1 As List(Of String) = New List(Of String)(System.IO.Directory.EnumerateDirectories(DirectoryName))
                         If directories_lvl_1.Count > 0 Then
                             'alle Ordner umbenennen, die einen Bindestrich enthalten
                             For Each subDirectoryName In directories_lvl_1
@@ -111,25 +111,25 @@ Public Class frmDuplikatsuche
                                     Dim strTeil As String
                                     strTeil = Path.GetFileName(subDirectoryName)
                                     Dim strPart As String = strTeil.Replace("-", "_")
-                                    My.Computer.FileSystem.RenameDirectory(subDirectoryName.ToString, strPart)
+                                    My.Computer.FileSystem.RenameDirectory(subDirectoryName, strPart)
                                 End If
                             Next
-                            directories_lvl_1 = New List(Of String)(System.IO.Directory.EnumerateDirectories(DirectoryName.ToString))
+                            directories_lvl_1 = New List(Of String)(System.IO.Directory.EnumerateDirectories(DirectoryName))
                             For Each subDirectoryName In directories_lvl_1
-                                Speicherort = New DirectoryInfo(subDirectoryName.ToString)
+                                Speicherort = New DirectoryInfo(subDirectoryName)
                                 If Speicherort.GetFiles.Count > 0 Then
                                     For Each Datei In Speicherort.GetFiles
                                         Dim strDateiEndung As String
-                                        strDateiEndung = Datei.Name.ToString.ToLower.Substring(Datei.Name.ToString.LastIndexOf(".") + 1).Trim
+                                        strDateiEndung = Datei.Name.ToLower.Substring(Datei.Name.LastIndexOf(".") + 1).Trim
                                         Select Case strDateiEndung
                                             Case "jpg", "bmp", "jpeg", "emf", "exif", "gif", "icon", "png", "tiff", "wmf"
-                                                lstImport.Add(subDirectoryName.ToString & "\" & Datei.Name & vbCrLf)
-                                                lblHw.Text = subDirectoryName.ToString & "\" & Datei.Name
+                                                lstImport.Add(subDirectoryName & "\" & Datei.Name & vbCrLf)
+                                                lblHw.Text = subDirectoryName & "\" & Datei.Name
                                                 lblHw.Refresh()
                                         End Select
                                     Next
                                 End If
-                                Dim directories_lvl_2 As List(Of String) = New List(Of String)(System.IO.Directory.EnumerateDirectories(subDirectoryName.ToString))
+                                Dim directories_lvl_2 As List(Of String) = New List(Of String)(System.IO.Directory.EnumerateDirectories(subDirectoryName))
                                 If directories_lvl_2.Count > 0 Then
                                     'alle Ordner umbenennen, die einen Bindestrich enthalten
                                     For Each subsubDirectoryName In directories_lvl_2
@@ -137,25 +137,25 @@ Public Class frmDuplikatsuche
                                             Dim strTeil As String
                                             strTeil = Path.GetFileName(subsubDirectoryName)
                                             Dim strPart As String = strTeil.Replace("-", "_")
-                                            My.Computer.FileSystem.RenameDirectory(subsubDirectoryName.ToString, strPart)
+                                            My.Computer.FileSystem.RenameDirectory(subsubDirectoryName, strPart)
                                         End If
                                     Next
-                                    directories_lvl_2 = New List(Of String)(System.IO.Directory.EnumerateDirectories(subDirectoryName.ToString))
+                                    directories_lvl_2 = New List(Of String)(System.IO.Directory.EnumerateDirectories(subDirectoryName))
                                     For Each subsubDirectoryName In directories_lvl_2
-                                        Speicherort = New DirectoryInfo(subsubDirectoryName.ToString)
+                                        Speicherort = New DirectoryInfo(subsubDirectoryName)
                                         If Speicherort.GetFiles.Count > 0 Then
                                             For Each Datei In Speicherort.GetFiles
                                                 Dim strDateiEndung As String
-                                                strDateiEndung = Datei.Name.ToString.ToLower.Substring(Datei.Name.ToString.LastIndexOf(".") + 1).Trim
+                                                strDateiEndung = Datei.Name.ToLower.Substring(Datei.Name.LastIndexOf(".") + 1).Trim
                                                 Select Case strDateiEndung
                                                     Case "jpg", "bmp", "jpeg", "emf", "exif", "gif", "icon", "png", "tiff", "wmf"
-                                                        lstImport.Add(subsubDirectoryName.ToString & "\" & Datei.Name & vbCrLf)
-                                                        lblHw.Text = subsubDirectoryName.ToString & "\" & Datei.Name
+                                                        lstImport.Add(subsubDirectoryName & "\" & Datei.Name & vbCrLf)
+                                                        lblHw.Text = subsubDirectoryName & "\" & Datei.Name
                                                         lblHw.Refresh()
                                                 End Select
                                             Next
                                         End If
-                                        Dim directories_lvl_3 As List(Of String) = New List(Of String)(System.IO.Directory.EnumerateDirectories(subsubDirectoryName.ToString))
+                                        Dim directories_lvl_3 As List(Of String) = New List(Of String)(System.IO.Directory.EnumerateDirectories(subsubDirectoryName))
                                         If directories_lvl_3.Count > 0 Then
                                             'alle Ordner umbenennen, die einen Bindestrich enthalten
                                             For Each subsubsubDirectoryName In directories_lvl_3
@@ -163,20 +163,20 @@ Public Class frmDuplikatsuche
                                                     Dim strTeil As String
                                                     strTeil = Path.GetFileName(subsubsubDirectoryName)
                                                     Dim strPart As String = strTeil.Replace("-", "_")
-                                                    My.Computer.FileSystem.RenameDirectory(subsubsubDirectoryName.ToString, strPart)
+                                                    My.Computer.FileSystem.RenameDirectory(subsubsubDirectoryName, strPart)
                                                 End If
                                             Next
-                                            directories_lvl_3 = New List(Of String)(System.IO.Directory.EnumerateDirectories(subsubDirectoryName.ToString))
+                                            directories_lvl_3 = New List(Of String)(System.IO.Directory.EnumerateDirectories(subsubDirectoryName))
                                             For Each subsubsubDirectoryName In directories_lvl_3
-                                                Speicherort = New DirectoryInfo(subsubsubDirectoryName.ToString)
+                                                Speicherort = New DirectoryInfo(subsubsubDirectoryName)
                                                 If Speicherort.GetFiles.Count > 0 Then
                                                     For Each Datei In Speicherort.GetFiles
                                                         Dim strDateiEndung As String
-                                                        strDateiEndung = Datei.Name.ToString.ToLower.Substring(Datei.Name.ToString.LastIndexOf(".") + 1).Trim
+                                                        strDateiEndung = Datei.Name.ToLower.Substring(Datei.Name.LastIndexOf(".") + 1).Trim
                                                         Select Case strDateiEndung
                                                             Case "jpg", "bmp", "jpeg", "emf", "exif", "gif", "icon", "png", "tiff", "wmf"
-                                                                lstImport.Add(subsubsubDirectoryName.ToString & "\" & Datei.Name & vbCrLf)
-                                                                lblHw.Text = subsubsubDirectoryName.ToString & "\" & Datei.Name
+                                                                lstImport.Add(subsubsubDirectoryName & "\" & Datei.Name & vbCrLf)
+                                                                lblHw.Text = subsubsubDirectoryName & "\" & Datei.Name
                                                                 lblHw.Refresh()
                                                         End Select
                                                     Next
@@ -189,7 +189,7 @@ Public Class frmDuplikatsuche
                         End If
                     Next
                 Catch ex As Exception
-                    MsgBox("Der Ordner [" & strNewPath.ToString & "] konnte nicht vollständig durchsucht werden:" & vbCrLf & ex.Message & vbCrLf & vbCrLf &
+                    MsgBox("Der Ordner [" & strNewPath & "] konnte nicht vollständig durchsucht werden:" & vbCrLf & ex.Message & vbCrLf & vbCrLf &
                            "Der Vorgang wird abgebrochen")
                     sender.enabled = True
                     Exit Sub
@@ -237,7 +237,7 @@ Public Class frmDuplikatsuche
                 For i = 0 To lstImport.Count - 1
                     Try
                         ' Trim removes the vbCrLf appended when the path was collected.
-                        pfad = lstImport(i).ToString.Trim
+                        pfad = lstImport(i).Trim
                     Catch ex As Exception
                         'kein Foto
                     End Try
@@ -253,8 +253,8 @@ Public Class frmDuplikatsuche
                             ' The stored path gets _ in place of each ', so for such files it no
                             ' longer names the file on disk. Fotos_exportieren passes this altered
                             ' path on.
-                            If pfad.Trim.ToString.Contains("'") = True Then
-                                pfad = pfad.Trim.ToString.Replace("'", "_")
+                            If pfad.Trim.Contains("'") = True Then
+                                pfad = pfad.Trim.Replace("'", "_")
                             End If
                             Dim Fbcmd2 = New FbCommand("INSERT INTO TEMP_DUPL_EX (PFAD,IMG_DATA) VALUES (@Pfad,@Photo)", FbCn)
                             Fbcmd2.Parameters.AddWithValue("@Pfad", pfad.Trim)
@@ -302,7 +302,7 @@ Public Class frmDuplikatsuche
                     Dim sw As New StreamWriter(fsOut) With {.NewLine = vbCrLf}
                     Try
                         For i = 0 To lstOutOfMemoryException.Count - 1
-                            sw.WriteLine(lstOutOfMemoryException(i).ToString)
+                            sw.WriteLine(lstOutOfMemoryException(i))
                         Next
                     Catch ex As Exception
                     End Try
@@ -328,7 +328,7 @@ Public Class frmDuplikatsuche
                 End If
                 Fotos_exportieren()
             Else
-                MsgBox("Der ausgewählte Ordner [" & strNewPath.ToString & "] enthält - mit Unterordnern - keine Fotos")
+                MsgBox("Der ausgewählte Ordner [" & strNewPath & "] enthält - mit Unterordnern - keine Fotos")
             End If
             lblHw.Text = ""
             lblHw.Refresh()
@@ -362,10 +362,10 @@ Public Class frmDuplikatsuche
         Try
             content = sr.ReadToEnd()
             ' Trim and RemoveEmptyEntries drop blank lines, including a trailing empty one.
-            lines = content.ToString.Trim.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+            lines = content.Trim.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             If lines.Length > 0 Then
                 For i = 0 To lines.Length - 1
-                    lstOutOfMemoryException.Add(lines(i).ToString)
+                    lstOutOfMemoryException.Add(lines(i))
                 Next
             End If
             sr.Close()
@@ -373,9 +373,9 @@ Public Class frmDuplikatsuche
         End Try
         For i = 0 To lstOutOfMemoryException.Count - 1
             Try
-                pfadSplit = lstOutOfMemoryException(i).ToString.Split(New String() {"\"}, StringSplitOptions.RemoveEmptyEntries)
-                strTemp = pfadSplit(pfadSplit.Length - 2).ToString & "\" & pfadSplit(pfadSplit.Length - 1).ToString
-                pfad = lstOutOfMemoryException(i).ToString
+                pfadSplit = lstOutOfMemoryException(i).Split(New String() {"\"}, StringSplitOptions.RemoveEmptyEntries)
+                strTemp = pfadSplit(pfadSplit.Length - 2) & "\" & pfadSplit(pfadSplit.Length - 1)
+                pfad = lstOutOfMemoryException(i)
             Catch ex As Exception
                 ' Exit For ends the loop at a malformed line. That line and all later ones stay in
                 ' the file, so the check below restarts again.
@@ -386,8 +386,8 @@ Public Class frmDuplikatsuche
                 ' The line stays in the file and is retried after the next restart.
                 GoTo nextDatei
             Else
-                If pfad.Trim.ToString.Contains("'") = True Then
-                    pfad = pfad.Trim.ToString.Replace("'", "_")
+                If pfad.Trim.Contains("'") = True Then
+                    pfad = pfad.Trim.Replace("'", "_")
                 End If
                 Fbcmd = New FbCommand("INSERT INTO TEMP_DUPL_EX (PFAD,IMG_DATA) VALUES (@Pfad,@Photo)", FbCn)
                 Fbcmd.Parameters.AddWithValue("@Pfad", pfad)
@@ -405,7 +405,7 @@ Public Class frmDuplikatsuche
                     Dim liste As New List(Of String)
                     liste.AddRange(zeilen)
                     ' Die folgende Zeile aus der Liste löschen
-                    liste.Remove(lstOutOfMemoryException(i).ToString)
+                    liste.Remove(lstOutOfMemoryException(i))
                     ' Listeninhalt als Zeilenarray auslesen
                     Dim neueZeilen As String() = liste.ToArray
                     ' Die verringerte Liste wieder in die Datei schreiben
@@ -431,7 +431,7 @@ nextDatei:
         Try
             sr = New StreamReader(strStartPath & "Duplikat_OutOfMemoryException")
             content = sr.ReadToEnd()
-            lines = content.ToString.Trim.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+            lines = content.Trim.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             sr.Close()
             ' Only an empty file is deleted; any remaining line triggers another restart.
             If lines.Length = 0 Then
@@ -641,16 +641,16 @@ nextDatei:
             End If
             lblHw.Text = "Die Originalfotos im Pfad [" & strSicherungOriginale & "] werden jetzt gelöscht"
             lblHw.Refresh()
-            Dim Ordner As New DirectoryInfo(strOrdner.ToString)
+            Dim Ordner As New DirectoryInfo(strOrdner)
             For Each Datei In Ordner.GetFiles
                 Dim strDateiEndung As String
-                strDateiEndung = Datei.Name.ToString.ToLower.Substring(Datei.Name.ToString.LastIndexOf(".") + 1).Trim
+                strDateiEndung = Datei.Name.ToLower.Substring(Datei.Name.LastIndexOf(".") + 1).Trim
                 Select Case strDateiEndung
                     Case "jpg", "bmp", "jpeg", "emf", "exif", "gif", "icon", "png", "tiff", "wmf"
                         Try
                             ' Files are moved, not deleted. A name already present in the backup
                             ' folder throws, and that file stays where it is.
-                            My.Computer.FileSystem.MoveFile(Datei.FullName.ToString, strSicherungOriginale & "\" & Datei.Name.ToString)
+                            My.Computer.FileSystem.MoveFile(Datei.FullName, strSicherungOriginale & "\" & Datei.Name)
                         Catch ex As Exception
                         End Try
                 End Select
