@@ -6,12 +6,12 @@ Public Class frmDevDevelopper
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Both tests are substring matches on the lower-cased text; the statement is not parsed.
-        If TbxSQLStatement.Text.ToString.Trim.ToLower.Contains("delete") And Not TbxSQLStatement.Text.ToString.Trim.ToLower.Contains("where") Then
+        If TbxSQLStatement.Text.Trim.ToLower.Contains("delete") And Not TbxSQLStatement.Text.Trim.ToLower.Contains("where") Then
             ' Only No cancels. Yes falls through and runs the statement.
             If MessageBox.Show("Dieses sql-Statement ist gefährlich, da es alle Datensätze löscht!", "Achtung, es droht vollständiger Datenverlust", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly, False) = DialogResult.No Then Exit Sub
         End If
 
-        sql = TbxSQLStatement.Text.ToString.Trim
+        sql = TbxSQLStatement.Text.Trim
         Fbcmd = New FirebirdSql.Data.FirebirdClient.FbCommand(sql, FbCn)
         Try
             Fbcmd.ExecuteNonQuery()
@@ -80,7 +80,7 @@ Public Class frmDevDevelopper
     Private Sub BtnTabellenLaden_Click(sender As Object, e As EventArgs) Handles BtnTabellenLaden.Click
         sender.enabled = False
 
-        sql = TbxSqlTabelleLaden.Text.ToString.Trim
+        sql = TbxSqlTabelleLaden.Text.Trim
         Dim dt As New DataTable
 
         FbDaLage = New FirebirdSql.Data.FirebirdClient.FbDataAdapter(sql, FbCn)
@@ -212,7 +212,7 @@ Public Class frmDevDevelopper
         BtnTabellenLaden.PerformClick()
         ' Wraps the query as a derived table, e.g. "SELECT COUNT(*) FROM (SELECT ID, PFAD  FROM
         ' TEMP_DUPL_EX)".
-        sql = "SELECT COUNT(*) FROM (" & TbxSqlTabelleLaden.Text.ToString.Trim & ")"
+        sql = "SELECT COUNT(*) FROM (" & TbxSqlTabelleLaden.Text.Trim & ")"
         Dim anzahl As Integer = 0
         Fbcmd = New FirebirdSql.Data.FirebirdClient.FbCommand(sql, FbCn)
         Try
