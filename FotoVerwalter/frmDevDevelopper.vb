@@ -6,12 +6,12 @@ Public Class frmDevDevelopper
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Both tests are substring matches on the lower-cased text; the statement is not parsed.
-        If TbxSQLStatement.Text.ToString.Trim.ToLower.Contains("delete") And Not TbxSQLStatement.Text.ToString.Trim.ToLower.Contains("where") Then
+        If TbxSQLStatement.Text.Trim.ToLower.Contains("delete") And Not TbxSQLStatement.Text.Trim.ToLower.Contains("where") Then
             ' Only No cancels. Yes falls through and runs the statement.
             If MessageBox.Show("Dieses sql-Statement ist gefährlich, da es alle Datensätze löscht!", "Achtung, es droht vollständiger Datenverlust", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly, False) = DialogResult.No Then Exit Sub
         End If
 
-        sql = TbxSQLStatement.Text.ToString.Trim
+        sql = TbxSQLStatement.Text.Trim
         Fbcmd = New FirebirdSql.Data.FirebirdClient.FbCommand(sql, FbCn)
         Try
             Fbcmd.ExecuteNonQuery()
@@ -39,8 +39,6 @@ Public Class frmDevDevelopper
 
         alle_Tabellen_laden()
 
-        Dim RandomBindingSource As New BindingSource
-        RandomBindingSource.DataSource = FB_tables_Systemrechner
         ' dv is shared by all grids and is replaced on every load.
         dv = New DataView(FB_tables_Systemrechner)
 
@@ -82,7 +80,7 @@ Public Class frmDevDevelopper
     Private Sub BtnTabellenLaden_Click(sender As Object, e As EventArgs) Handles BtnTabellenLaden.Click
         sender.enabled = False
 
-        sql = TbxSqlTabelleLaden.Text.ToString.Trim
+        sql = TbxSqlTabelleLaden.Text.Trim
         Dim dt As New DataTable
 
         FbDaLage = New FirebirdSql.Data.FirebirdClient.FbDataAdapter(sql, FbCn)
@@ -93,8 +91,6 @@ Public Class frmDevDevelopper
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
-        Dim RandomBindingSource As New BindingSource
-        RandomBindingSource.DataSource = dt
         dv = New DataView(dt)
 
         'zuerst den Style für die Spaltenüberschriften vorbereiten
@@ -191,22 +187,22 @@ Public Class frmDevDevelopper
     End Sub
 
     Private Sub DgvTabellen_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DgvTabellen.CellClick
-        Dim sqlWhere As String = ""
+        Dim strSpalten As String = ""
         Try
             ' An empty cell makes Value Nothing. The exception is swallowed and the previous text
             ' in TbxSqlTabelleLaden is loaded again.
             Select Case DgvTabellen.CurrentCell.Value.ToString.Trim
                 Case "FOTO"
-                    sqlWhere = "ID,GRUPPE_1,GRUPPE_2,FOTO_NAME,JAHR,AUFN_DATUM,GERAET,KAMERA_TYP,NOTIZEN,SCHLAGWOERTER,AK_TIV,DOPPELTE,FOTOBUCH"
-                    TbxSqlTabelleLaden.Text = "SELECT " & sqlWhere & " FROM FOTO"
+                    strSpalten = "ID,GRUPPE_1,GRUPPE_2,FOTO_NAME,JAHR,AUFN_DATUM,GERAET,KAMERA_TYP,NOTIZEN,SCHLAGWOERTER,AK_TIV,DOPPELTE,FOTOBUCH"
+                    TbxSqlTabelleLaden.Text = "SELECT " & strSpalten & " FROM FOTO"
                 Case "TEMP_DUPL_EX"
-                    sqlWhere = "ID, PFAD "
-                    TbxSqlTabelleLaden.Text = "SELECT " & sqlWhere & " FROM TEMP_DUPL_EX"
+                    strSpalten = "ID, PFAD "
+                    TbxSqlTabelleLaden.Text = "SELECT " & strSpalten & " FROM TEMP_DUPL_EX"
                 ' Any table name other than FOTO and TEMP_DUPL_EX loads DUPLETTEN with the FOTO
                 ' column list.
                 Case Else
-                    sqlWhere = "ID,GRUPPE_1,GRUPPE_2,FOTO_NAME,JAHR,AUFN_DATUM,GERAET,KAMERA_TYP,NOTIZEN,SCHLAGWOERTER,AK_TIV,DOPPELTE,FOTOBUCH"
-                    TbxSqlTabelleLaden.Text = "SELECT " & sqlWhere & " FROM DUPLETTEN"
+                    strSpalten = "ID,GRUPPE_1,GRUPPE_2,FOTO_NAME,JAHR,AUFN_DATUM,GERAET,KAMERA_TYP,NOTIZEN,SCHLAGWOERTER,AK_TIV,DOPPELTE,FOTOBUCH"
+                    TbxSqlTabelleLaden.Text = "SELECT " & strSpalten & " FROM DUPLETTEN"
             End Select
         Catch ex As Exception
 
@@ -216,7 +212,7 @@ Public Class frmDevDevelopper
         BtnTabellenLaden.PerformClick()
         ' Wraps the query as a derived table, e.g. "SELECT COUNT(*) FROM (SELECT ID, PFAD  FROM
         ' TEMP_DUPL_EX)".
-        sql = "SELECT COUNT(*) FROM (" & TbxSqlTabelleLaden.Text.ToString.Trim & ")"
+        sql = "SELECT COUNT(*) FROM (" & TbxSqlTabelleLaden.Text.Trim & ")"
         Dim anzahl As Integer = 0
         Fbcmd = New FirebirdSql.Data.FirebirdClient.FbCommand(sql, FbCn)
         Try
@@ -258,8 +254,6 @@ Public Class frmDevDevelopper
         sender.enabled = False
 
 
-        Dim RandomBindingSource As New BindingSource
-        RandomBindingSource.DataSource = tblFeldnamen
         dv = New DataView(tblFeldnamen)
 
         'zuerst den Style für die Spaltenüberschriften vorbereiten
