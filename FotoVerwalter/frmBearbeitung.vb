@@ -42,16 +42,16 @@ Public Class frmBearbeitung
 
         tmrFormMove.Start()
 
-        dowork()
+        Ausgangsposition_merken()
     End Sub
 
     Private Sub Me_MouseUp(sender As Object, e As MouseEventArgs) Handles Me.MouseUp
         tmrFormMove.Stop()
         ' The drag baseline is taken again here, so the next press starts from the final position.
-        dowork()
+        Ausgangsposition_merken()
     End Sub
 
-    Private Sub dowork()
+    Private Sub Ausgangsposition_merken()
         appLocation = Me.Location
         cursorLocation = Cursor.Position
     End Sub

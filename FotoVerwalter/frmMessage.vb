@@ -1,5 +1,5 @@
 Public Class frmMessage
-    Private int As Integer = 0
+    Private intRestsekunden As Integer = 0
     Private _txt As String
     Private _time As Integer
 
@@ -22,14 +22,14 @@ Public Class frmMessage
     ''' time below 1 the count skips 0 and the form stays open.
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
-        int -= 1
-        If int = 0 Then
+        intRestsekunden -= 1
+        If intRestsekunden = 0 Then
             Me.Close()
         End If
     End Sub
 
     Private Sub frmMessage_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        int = _time
+        intRestsekunden = _time
         Label1.Text = _txt
 
     End Sub
