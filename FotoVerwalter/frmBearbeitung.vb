@@ -74,7 +74,7 @@ Public Class frmBearbeitung
                     .Items.Clear()
                     .BeginUpdate()
                     For iZahl As Integer = 0 To _lstGruppe.Count - 1
-                        .Items.Add(_lstGruppe(iZahl).ToString)
+                        .Items.Add(_lstGruppe(iZahl))
                     Next
                     .EndUpdate()
                     .Text = _strG1
@@ -90,7 +90,7 @@ Public Class frmBearbeitung
                     .Items.Clear()
                     .BeginUpdate()
                     For iZahl As Integer = 0 To _lstUnterGruppe.Count - 1
-                        .Items.Add(_lstUnterGruppe(iZahl).ToString)
+                        .Items.Add(_lstUnterGruppe(iZahl))
                     Next
                     .EndUpdate()
                     .Text = _strG2
@@ -107,7 +107,7 @@ Public Class frmBearbeitung
                     .Items.Clear()
                     .BeginUpdate()
                     For iZahl As Integer = 0 To _lstFotoname.Count - 1
-                        .Items.Add(_lstFotoname(iZahl).ToString)
+                        .Items.Add(_lstFotoname(iZahl))
                     Next
                     .EndUpdate()
                     .Text = _strName
@@ -182,29 +182,29 @@ Public Class frmBearbeitung
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
         With TbxGruppeNeu
-            If .Text.ToString.Trim.Length = 0 Then
+            If .Text.Trim.Length = 0 Then
                 MsgBox("Eingabe fehlt")
                 .Select()
                 .Focus()
                 Exit Sub
             Else
-                strGruppe = .Text.ToString.Trim
+                strGruppe = .Text.Trim
             End If
         End With
 
         With TbxUntergruppeNeu
-            If .Text.ToString.Trim.Length = 0 Then
+            If .Text.Trim.Length = 0 Then
                 MsgBox("Eingabe fehlt")
                 .Select()
                 .Focus()
                 Exit Sub
             Else
-                strUnterGruppe = .Text.ToString.Trim
+                strUnterGruppe = .Text.Trim
             End If
         End With
 
-        strBildname = TbxNameNeu.Text.ToString.Trim
-        strBildBeschreibung = tbxBeschreibungNeu.Text.ToString.Trim
+        strBildname = TbxNameNeu.Text.Trim
+        strBildBeschreibung = tbxBeschreibungNeu.Text.Trim
         blabbrechen = False
         ' The results are already copied into fields, so clearing the boxes does not affect the
         ' properties.
@@ -245,20 +245,20 @@ Public Class frmBearbeitung
     End Property
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        TbxGruppeNeu.Text = CbxGruppe.Text.ToString.Trim
+        TbxGruppeNeu.Text = CbxGruppe.Text.Trim
 
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
-        TbxUntergruppeNeu.Text = cbxUnterGruppe.Text.ToString.Trim
+        TbxUntergruppeNeu.Text = cbxUnterGruppe.Text.Trim
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        TbxNameNeu.Text = CbxName.Text.ToString.Trim
+        TbxNameNeu.Text = CbxName.Text.Trim
     End Sub
 
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
-        tbxBeschreibungNeu.Text = tbxBeschreibung.Text.ToString.Trim
+        tbxBeschreibungNeu.Text = tbxBeschreibung.Text.Trim
     End Sub
 
     ''' <summary>

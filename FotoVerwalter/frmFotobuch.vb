@@ -14,15 +14,15 @@ Public Class frmFotobuch
 
         If RdbtnOrdnerErstellen.Checked = True Then
             Try
-                If My.Computer.FileSystem.DirectoryExists(LblPfad.Text.ToString.Trim) = False Then
-                    My.Computer.FileSystem.CreateDirectory(LblPfad.Text.ToString.Trim)
+                If My.Computer.FileSystem.DirectoryExists(LblPfad.Text.Trim) = False Then
+                    My.Computer.FileSystem.CreateDirectory(LblPfad.Text.Trim)
                 End If
             Catch ex As Exception
                 MsgBox("Der Ordner konnte nicht angelegt werden. Überprüf den eingegebenen Pfad")
                 ' The dialog stays open and _abbruch remains True.
                 Exit Sub
             End Try
-            strBuchName = TbxBuchname.Text.ToString.Trim
+            strBuchName = TbxBuchname.Text.Trim
         Else
             blBrowserÖffnen = True
         End If
@@ -39,20 +39,20 @@ Public Class frmFotobuch
         ' button, so a name can be entered only after a format has been picked.
         GbxZiel.Enabled = False
         If rdbtn.Checked Then
-            Dim aktName As String = rdbtn.Name.ToString
-            If aktName = Rdbtn1.Name.ToString Then
+            Dim aktName As String = rdbtn.Name
+            If aktName = Rdbtn1.Name Then
                 intFormat = 1
-            ElseIf aktName = Rdbtn2.Name.ToString Then
+            ElseIf aktName = Rdbtn2.Name Then
                 intFormat = 2
-            ElseIf aktName = Rdbtn3.Name.ToString Then
+            ElseIf aktName = Rdbtn3.Name Then
                 intFormat = 3
-            ElseIf aktName = Rdbtn4.Name.ToString Then
+            ElseIf aktName = Rdbtn4.Name Then
                 intFormat = 4
-            ElseIf aktName = Rdbtn5.Name.ToString Then
+            ElseIf aktName = Rdbtn5.Name Then
                 intFormat = 5
-            ElseIf aktName = Rdbtn6.Name.ToString Then
+            ElseIf aktName = Rdbtn6.Name Then
                 intFormat = 6
-            ElseIf aktName = Rdbtn7.Name.ToString Then
+            ElseIf aktName = Rdbtn7.Name Then
                 ' Keeping the original maps to 0, which is also the initial value.
                 intFormat = 0
             End If

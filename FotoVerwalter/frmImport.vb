@@ -50,7 +50,7 @@ Public Class frmImport
 
         'Kategorie und Gruppe sind Pflicht
         For Each cbx As ComboBox In {CbxKategorie, CbxGruppe}
-            If cbx.Text.ToString.Trim.Length = 0 Then
+            If cbx.Text.Trim.Length = 0 Then
                 MsgBox("Eingabe fehlt")
                 cbx.Select()
                 cbx.Focus()

@@ -30,7 +30,7 @@ Public Class frmNeueGruppe
     ''' Writes the new name into GRUPPE_2 of every given photo ID.
     ''' </summary>
     Private Sub BtnOK_Click(sender As Object, e As EventArgs) Handles BtnOK.Click
-        Dim strName As String = TbxGruppeNeu.Text.ToString.Trim
+        Dim strName As String = TbxGruppeNeu.Text.Trim
         If strName.Length = 0 Then
             MsgBox("Eingabe fehlt")
             TbxGruppeNeu.Select()

@@ -50,7 +50,7 @@ Public Class frmWinExplore
         LblPfad.Text = e.Node.Tag.ToString
         Try
             For Each Datei As FileInfo In New DirectoryInfo(e.Node.Tag.ToString).GetFiles.OrderBy(Function(f) f.Name)
-                Dim strDateiEndung As String = Datei.Name.ToString.ToLower.Substring(Datei.Name.ToString.LastIndexOf(".") + 1).Trim
+                Dim strDateiEndung As String = Datei.Name.ToLower.Substring(Datei.Name.LastIndexOf(".") + 1).Trim
                 Select Case strDateiEndung
                     Case "jpg", "bmp", "jpeg", "emf", "exif", "gif", "icon", "png", "tiff", "wmf"
                         LbxFotos.Items.Add(Datei.Name)
