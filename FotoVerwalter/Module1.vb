@@ -110,12 +110,12 @@ Module Module1
         '***************************************************************************************************************
 
         'Datum aus dem Namen aus dem Format yyyy_mm_dd herausfiltern
-        Dim strFlightdate As String
+        Dim strDatum As String
         Dim result1() As String = InputString.Split(New String() {"."}, StringSplitOptions.RemoveEmptyEntries)
         Try
-            strFlightdate = result1(0).Substring(result1(0).Length - 10, 10).Replace("_", "/")
-            If IsDate(strFlightdate) Then
-                Return CDate(strFlightdate)
+            strDatum = result1(0).Substring(result1(0).Length - 10, 10).Replace("_", "/")
+            If IsDate(strDatum) Then
+                Return CDate(strDatum)
             End If
         Catch ex As Exception
         End Try
@@ -650,7 +650,7 @@ Module Module1
 
             Try
                 .Execute()
-                Backupfile_verschieben_Fibu(strFile, strStartPath & "Resources\Datensicherung")
+                Backupfile_verschieben(strFile, strStartPath & "Resources\Datensicherung")
             Catch ex As Exception
                 MsgBox("Die Datenrücksicherung ist fehlgeschlagen")
             End Try
@@ -658,7 +658,7 @@ Module Module1
         End With
     End Sub
 
-    Private Sub Backupfile_verschieben_Fibu(file As String, path As String)
+    Private Sub Backupfile_verschieben(file As String, path As String)
         Try
             My.Computer.FileSystem.CopyFile(path & "\RestoreSource\" & file, path & "\Backups\" & file, True)
             Try
@@ -965,7 +965,7 @@ Module Module1
     'Identische Dateien in der DB kennzeichnen
     Public Function Dupletten_kennzeichnen() As Integer
 
-        Dim intDeleted As Integer = 0 'Anzahl gekennzeichneter Dateien
+        Dim intGekennzeichnet As Integer = 0 'Anzahl gekennzeichneter Dateien
         'Alle Fotos als nicht Doppelt eintragen*******************************
         sql = "UPDATE FOTO SET DOPPELTE = 0"
         Fbcmd = New FbCommand(sql, FbCn)
@@ -1007,12 +1007,12 @@ Module Module1
         sql = "SELECT COUNT(ID) FROM FOTO WHERE DOPPELTE = 1"
         Fbcmd = New FbCommand(sql, FbCn)
         Try
-            intDeleted = Fbcmd.ExecuteScalar  ' aktuellen Wert aus der DB holen
+            intGekennzeichnet = Fbcmd.ExecuteScalar  ' aktuellen Wert aus der DB holen
         Catch ex As Exception
         End Try
 
         '*********************************************************************************************************
-        Return intDeleted
+        Return intGekennzeichnet
     End Function
 
     Public Function Bild_löschen(intID As Integer) As Boolean
@@ -1091,9 +1091,9 @@ Module Module1
 
                 Case < intInstalledVersionNumber 'Debugmodus--> Es geht aus nur sehr selten vor, dass server version kleiner
                     Dim strMessage As String = "Debugmodus"
-                    Dim frmMessage_Dupletten_loeschen As New frmMessage(strMessage, 20)
-                    frmMessage_Dupletten_loeschen.TopMost = True
-                    frmMessage_Dupletten_loeschen.Show()
+                    Dim frmMeldung As New frmMessage(strMessage, 20)
+                    frmMeldung.TopMost = True
+                    frmMeldung.Show()
                     Return True
 
                 Case > intInstalledVersionNumber
@@ -1177,18 +1177,18 @@ Module Module1
             If IsAdmin Then 'Aktueller Nutzer ist Admin
                 strMeldung = "Die neuste Version des Programms wurde erfolgreich heruntergeladen" & vbNewLine &
                     "und wird mit dem nächsten Programmstart installiert"
-                Dim frmMessage_Dupletten_loeschen As New frmMessage(strMeldung, 10)
-                frmMessage_Dupletten_loeschen.TopMost = True
-                frmHaupt.Invoke(Sub() frmMessage_Dupletten_loeschen.ShowDialog(frmHaupt))
+                Dim frmMeldung As New frmMessage(strMeldung, 10)
+                frmMeldung.TopMost = True
+                frmHaupt.Invoke(Sub() frmMeldung.ShowDialog(frmHaupt))
             Else
                 strMeldung = "Die neuste Version des Programms wurde erfolgreich heruntergeladen" & vbNewLine &
                     "und wird mit dem nächsten Programmstart installiert" & vbNewLine & vbNewLine &
                     "Wichtiger Hinweis:" & vbNewLine &
                 "Sollte der aktuelle Nutzer nicht über Administratorrechte verfügen," & vbNewLine &
                 "muss FotoVerwalter zur Aktualisierung von einem Nutzer mit Admin-Rechten gestartet werden!"
-                Dim frmMessage_Dupletten_loeschen As New frmMessage(strMeldung, 20)
-                frmMessage_Dupletten_loeschen.TopMost = True
-                frmHaupt.Invoke(Sub() frmMessage_Dupletten_loeschen.ShowDialog(frmHaupt))
+                Dim frmMeldung As New frmMessage(strMeldung, 20)
+                frmMeldung.TopMost = True
+                frmHaupt.Invoke(Sub() frmMeldung.ShowDialog(frmHaupt))
 
             End If
         Catch ex As Exception
