@@ -43,7 +43,7 @@ Partial Public Class FrmHauptfenster
 
             If TypeOf ctrl Is RadioButton Then
 
-                AddHandler CType(ctrl, RadioButton).CheckedChanged, AddressOf Checked_false
+                AddHandler CType(ctrl, RadioButton).CheckedChanged, AddressOf Datumsfilter_wechseln
 
             End If
 
@@ -53,7 +53,7 @@ Partial Public Class FrmHauptfenster
 
     'Wechsel zwischen den im Filter befindlichen Datumswerten (Aufnahme- oder Archivierungsdatum)
 
-    Private Sub Checked_false(sender As Object, e As EventArgs)
+    Private Sub Datumsfilter_wechseln(sender As Object, e As EventArgs)
 
         For Each ctrl As Control In GbxFilter.Controls
 
